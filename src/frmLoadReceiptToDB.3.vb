@@ -217,7 +217,7 @@ noyes:              '-----------------------------------------------------------
                                 Else
 ' Reached when the already-loaded folder does not exist.
 strpath:
-                                    MsgBox(strLanguage_LoadReceiptToDB(63) & strZPath & strLanguage_LoadReceiptToDB(37) & vbNewLine & strLanguage_LoadReceiptToDB(62), MsgBoxStyle.Critical)
+                                    MsgBox(strLanguage_LoadReceiptToDB(63) & strAlreadyLoadedZpath & strLanguage_LoadReceiptToDB(37) & vbNewLine & strLanguage_LoadReceiptToDB(62), MsgBoxStyle.Critical)
                                     frmSettings.Show()
                                     Me.Close()
                                 End If

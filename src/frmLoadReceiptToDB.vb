@@ -90,6 +90,18 @@ Partial Public Class frmLoadReceiptToDB
     Public strSelectedZFiles() As String 'array with the selected files
 
 
+    ''' <summary>
+    ''' The Z files in the receipt folder (the extensions of ZsFileExt(POSKindNum)). The folder is
+    ''' read each time, so the list is right whether or not the window was ever loaded.
+    ''' </summary>
+    Public ReadOnly Property ArrayZPathFiles As String()
+        Get
+            Dim Folder As String = If(String.IsNullOrEmpty(strZPath), strDefZPath, strZPath)
+            If Not IO.Directory.Exists(Folder) Then Return New String() {}
+            Return IO.Directory.GetFiles(Folder).Where(Function(f) isContained(GetExt(f), ZsFileExt(POSKindNum), True)).ToArray
+        End Get
+    End Property
+
     Private ProtectSelctIStore As Boolean = False
     Private ProtectSelctIBox As Boolean = False
     Private protectGeneral As Boolean = False

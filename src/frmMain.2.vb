@@ -163,6 +163,33 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' Runs the main window action the typed command names (frmHelp lists them); Go and the Enter
+    ''' key start it. Anything else blinks the unknown-command label.
+    ''' </summary>
+    Private Sub cmdGo_Click(sender As System.Object, e As System.EventArgs) Handles cmdGo.Click
+        Select Case txtCommands.Text.Trim.ToLower
+            Case "load" : btnLoadReceiptToDB_Click(sender, e)
+            Case "loadall" : cmdLoadAllZs_Click(sender, e)
+            Case "autoload" : AutoLoadZtoDB()
+            Case "lastautoload" : cmdLastAutoload_Click(sender, e)
+            Case "today" : btnTodaysZStat_Click(sender, e)
+            Case "general" : btnGeneralStatistics_Click(sender, e)
+            Case "total" : btnStatZTotal_Click(sender, e)
+            Case "products" : btnProductsStat_Click(sender, e)
+            Case "freeproducts" : btnFreeProductStat_Click(sender, e)
+            Case "orders" : btnOrderStat_Click(sender, e)
+            Case "servers" : btnServerStat_Click(sender, e)
+            Case "maintenance" : btnDatabaseMaintenance_Click(sender, e)
+            Case "settings" : cmdSettings_Click(sender, e)
+            Case "help" : cmdHelp_Click(sender, e)
+            Case "expiration" : cmdExpirationDate_Click(sender, e)
+            Case "about" : mnuAbout_Click(sender, e)
+            Case "exit" : btnExit_Click(sender, e)
+            Case Else : tmrUnknownCmd.Enabled = True
+        End Select
+    End Sub
+
     Private Sub mniSuggestOrComplain_Click(sender As System.Object, e As System.EventArgs) Handles mniSuggestOrComplain.Click
         frmSuggestionAndComplaint.Show()
     End Sub
@@ -213,11 +240,11 @@ Partial Public Class frmMain
     Private Sub cmdLoadAllZs_Click(sender As System.Object, e As System.EventArgs) Handles cmdLoadAllZs.Click
         Const strFiles = "*.ArchiveZ"
 
-        ' The timer starts only if at least one "*.ArchiveZ" file exists. Each failure case shows
+        ' The auto-load starts only if at least one "*.ArchiveZ" file exists. Each failure case shows
         ' its own message and returns with the timer off.
         If Directory.Exists(strDefZPath) Then
             If Directory.GetFiles(strDefZPath, strFiles).Length > 0 Then
-                tmrAutoLoadAll_Z.Enabled = True
+                AutoLoadZtoDB()
             Else
                 MsgBox(strLanguage_Main(69) & vbNewLine & strDefZPath & vbNewLine & Chr(34) & strFiles & Chr(34) & strLanguage_Main(21))
                 Exit Sub
@@ -358,7 +385,7 @@ Partial Public Class frmMain
                     ' one load, records that time and leaves the loop through Exit Sub. Files
                     ' after it are not looked at on this tick.
                     If DateTime.Compare(guessLastAutoLoadTime(GuessDateTime), LastAutoLoadDateTime) > 0 Then
-                        tmrAutoLoadAll_Z.Enabled = True
+                        AutoLoadZtoDB()
                         LastAutoLoadDateTime = guessLastAutoLoadTime(GuessDateTime)
                         tmrAutoLoadCheckTime.Enabled = False
 
@@ -614,12 +641,12 @@ Partial Public Class frmMain
     '----------------------------------------------------------------------
 
     Private Sub mniZdir_Click(sender As System.Object, e As System.EventArgs) Handles mniZdir.Click
-        ' Setting 31 must hold text that CBool can convert, or this throws. NewPath is added
-        ' directly after the application folder, so it has to start with a path separator.
+        ' Setting 31 must hold text that CBool can convert, or this throws. With the override on,
+        ' the folder in use is strZPath, which the start resolved from setting 32.
         If CBool(strSettings(31).Substring("031OverRideReceptsPath=".Length)) = False Then
             RunOpenDir(strExplorerExe, strDefZPath, False, "", "Cannot find the specified file: ", " with arguments: ", False)
         Else
-            RunOpenDir(strExplorerExe, My.Application.Info.DirectoryPath & strSettings(32).Substring("032NewPath=".Length), False, "", "Cannot find the specified file: ", " with arguments: ", False)
+            RunOpenDir(strExplorerExe, strZPath, False, "", "Cannot find the specified file: ", " with arguments: ", False)
         End If
     End Sub
 

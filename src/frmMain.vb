@@ -150,14 +150,14 @@ Partial Public Class frmMain
                     lblState.Text = "Checking to see if someone changed his Computer Time"
                     Dim DateTamper As Boolean = False
                     CheckDateOfRegisterForCompTimeTamper(DateTamper)
-                    ' Leaving here skips everything below, including the code lists and the
-                    ' database steps.
-                    If DateTamper = False Then Exit Sub
+                    ' Tampering found stops the load here, before the code lists and the database
+                    ' steps.
+                    If DateTamper = True Then Exit Sub
 
                     lblState.Text = "Checking the General Blacklist file"
                     Dim IsBlacklisted As Boolean = False
                     CheckForBlacklistedKeyAndTakeAction(IsBlacklisted)
-                    If IsBlacklisted = False Then Exit Sub
+                    If IsBlacklisted = True Then Exit Sub
 
                     lblState.Text = "Check if the email is sent, and if not let's try to send it again"
                     If isEmailSent = False Then SendRegistrationEmail("", "null", "null", False)

@@ -1,4 +1,3 @@
-Imports Interop
 Imports AxWMPLib
 Imports Microsoft.VisualBasic.DateAndTime
 Imports WMPLib

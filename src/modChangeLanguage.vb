@@ -341,7 +341,7 @@ Module modChangeLanguage
             .lstSecondCategory.Add(Lang(13))
             .lstSecondCategory.Add(Lang(14))
             .lstSecondCategory.Add(Lang(15))
-            .lstSecondCategory.Add(Lang(17))
+            .lstSecondCategory.Add(Lang(16))
             .lstSecondCategory.Add(Lang(11))
 
             .lblName.Text = Lang(17)

@@ -290,7 +290,7 @@ Module modGlobal
         If glbDelCashRegisterNum <> "" Then
             DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelCashRegisterNum & ", "
         End If
-        glbDelZlvl = FindInLst(lstTablePurchasedItems, "Z's level=", "", True)
+        glbDelZlvl = FindInLst(lstTableDeletedItems, "Z's level=", "", True)
         If glbDelZlvl <> "" Then
             DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelZlvl & ", "
         End If
@@ -363,7 +363,7 @@ Module modGlobal
         If glbRetCashRegisterNum <> "" Then
             DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetCashRegisterNum & ", "
         End If
-        glbRetZlvl = FindInLst(lstTablePurchasedItems, "Z's level=", "", True)
+        glbRetZlvl = FindInLst(lstTableReturnedItems, "Z's level=", "", True)
         If glbRetZlvl <> "" Then
             DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetZlvl & ", "
         End If

@@ -131,6 +131,18 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("23:59:59")> _
+        Public Property StartingdateAndTime() As String
+            Get
+                Return CType(Me("StartingdateAndTime"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("StartingdateAndTime") = value
+            End Set
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.UserScopedSettingAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("http://shopcompany.example")> _
         Public Property CompanyWebsite() As String
             Get
