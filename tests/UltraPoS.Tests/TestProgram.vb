@@ -32,8 +32,9 @@ Public Module TestProgram
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Answers As New Queue(Of DialogResult)
     Public OnDialog As Func(Of Form, Boolean)
-
-    Private MainThread As Thread
+    Private UiThread As Thread
+    Private ReadOnly StartRequest As New AutoResetEvent(False)
+    Private Running As Boolean
     Private StartFailure As Exception
     Private ReadOnly Handled As New HashSet(Of Form)
     Private ReadOnly Watcher As New Timer(AddressOf AnswerModalForms, Nothing, 100, 100)
@@ -65,43 +66,77 @@ Public Module TestProgram
     End Sub
 
     ''' <summary>
+    ''' The program's thread. Each start runs the program's entry point again, with its own
+    ''' application object and default forms as at a real start; when it ends, the windows it left
+    ''' are closed. One thread serves every start, since Mono hands background work back to the
+    ''' first thread that ran windows.
+    ''' </summary>
+    Private Sub ProgramThread()
+        Dim Provider As Type = GetType(frmMain).Assembly.GetType("Ultra_PoS.My.MyProject+ThreadSafeObjectProvider`1")
+        Do
+            StartRequest.WaitOne()
+            For Each Made As Type In {GetType(Ultra_PoS.My.MyApplication), Provider.Assembly.GetType("Ultra_PoS.My.MyProject+MyForms")}
+                Provider.MakeGenericType(Made).GetField("m_ThreadStaticValue", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
+            Next
+            Try
+                Ultra_PoS.My.MyApplication.Main(New String() {})
+            Catch ex As Exception
+                StartFailure = ex
+            End Try
+            For Each LeftOpen As Form In Application.OpenForms.Cast(Of Form).ToArray
+                LeftOpen.Dispose()
+            Next
+            Running = False
+        Loop
+    End Sub
+
+    ''' <summary>
     ''' The running main window; the program is started when it does not run.
     ''' </summary>
     Public Function MainWindow() As frmMain
-        If MainThread Is Nothing OrElse Not MainThread.IsAlive Then Start()
+        If Not Running Then Start()
         Return Application.OpenForms.OfType(Of frmMain).First
     End Function
 
     ''' <summary>
-    ''' Starts the program through its own entry point and waits until its start-up has finished.
+    ''' Starts the program through its own entry point and waits until its start-up has finished:
+    ''' "Finished Main()" on its state label, or the program ending.
     ''' </summary>
     Public Sub Start()
-        MainThread = New Thread(Sub()
-                                    Try
-                                        Ultra_PoS.My.MyApplication.Main(New String() {})
-                                    Catch ex As Exception
-                                        StartFailure = ex
-                                    End Try
-                                End Sub) With {.IsBackground = True}
-        MainThread.SetApartmentState(ApartmentState.STA)
-        MainThread.Start()
-        ' The start-up ends with "Finished Main()" on its state label, or with the program ending.
+        If UiThread Is Nothing Then
+            UiThread = New Thread(AddressOf ProgramThread) With {.IsBackground = True}
+            UiThread.SetApartmentState(ApartmentState.STA)
+            UiThread.Start()
+        End If
+        StartFailure = Nothing
+        Running = True
+        StartRequest.Set()
         Dim Deadline As Date = Now.AddSeconds(60)
-        Do Until Application.OpenForms.OfType(Of frmMain).Any(Function(f) f.lblState.Text = "Finished Main()") OrElse Not MainThread.IsAlive
+        Do Until Application.OpenForms.OfType(Of frmMain).Any(Function(f) f.lblState.Text = "Finished Main()") OrElse Not Running
             If Now > Deadline Then Throw New TimeoutException("The program did not start.", StartFailure)
             Thread.Sleep(100)
         Loop
     End Sub
 
     ''' <summary>
-    ''' Ends the running program, if any.
+    ''' Ends the running program, if any, by closing its main window.
     ''' </summary>
     Public Sub [Stop]()
-        If MainThread Is Nothing OrElse Not MainThread.IsAlive Then Exit Sub
-        Dim Running As frmMain = Application.OpenForms.OfType(Of frmMain).FirstOrDefault
-        If Running IsNot Nothing Then Running.BeginInvoke(New Action(Sub() Running.Close()))
-        MainThread.Join(20000)
+        Dim Deadline As Date = Now.AddSeconds(30)
+        Do While Running
+            Dim Main As frmMain = Application.OpenForms.OfType(Of frmMain).FirstOrDefault
+            If Main IsNot Nothing AndAlso Main.IsHandleCreated Then Main.BeginInvoke(New Action(AddressOf Main.Close))
+            Thread.Sleep(300)
+            If Now > Deadline Then Throw New TimeoutException("The program did not end.")
+        Loop
     End Sub
+
+    ''' <summary>
+    ''' True while the program runs.
+    ''' </summary>
+    Public Function IsRunning() As Boolean
+        Return Running
+    End Function
 
     ''' <summary>
     ''' Runs code on the program's thread and hands back its result or its exception.
@@ -136,6 +171,21 @@ Public Module TestProgram
             Thread.Sleep(100)
         Loop
     End Sub
+
+    ''' <summary>
+    ''' Waits until a message box whose text contains Text has been answered, and gives its text.
+    ''' </summary>
+    Public Function WaitForMessage(ByVal Text As String, Optional ByVal Seconds As Integer = 30) As String
+        Dim Deadline As Date = Now.AddSeconds(Seconds)
+        Do
+            SyncLock Messages
+                Dim Found As String = Messages.FirstOrDefault(Function(m) m.Contains(Text))
+                If Found IsNot Nothing Then Return Found
+            End SyncLock
+            If Now > Deadline Then Throw New TimeoutException("No message """ & Text & """; seen: " & String.Join(" / ", Messages))
+            Thread.Sleep(100)
+        Loop
+    End Function
 
     ''' <summary>
     ''' Gives the shipped state back: the settings, an empty database made from the schema, and

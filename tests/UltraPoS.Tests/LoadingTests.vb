@@ -1,0 +1,134 @@
+''' <summary>
+''' Loading receipt files: by hand through the load window, and by the auto-load sequence.
+''' </summary>
+<Collection("Program")>
+Public Class LoadingTests
+
+    Private Const ExampleZ As String = "00010021_20120708.txt"
+
+    Private Shared Function LoadWindow() As frmLoadReceiptToDB
+        Return Ultra_PoS.My.MyProject.Forms.frmLoadReceiptToDB
+    End Function
+
+    Private Shared Function Lang(ByVal Index As Integer) As String
+        Return File.ReadAllLines(Root & "Language/English/frmLoadReceiptToDB.lng")(Index)
+    End Function
+
+    ''' <summary>
+    ''' Opens the load window from the main window, picks the last entry (all) of store, register
+    ''' and level, and loads; waits for the end message.
+    ''' </summary>
+    Public Shared Sub LoadByHand()
+        Run(Sub() MainWindow().btnLoadReceiptToDB.PerformClick())
+        Run(Sub()
+                With LoadWindow()
+                    .cbStoreNum.SelectedIndex = .cbStoreNum.Items.Count - 1
+                    .cbBoxNum.SelectedIndex = .cbBoxNum.Items.Count - 1
+                    .cbZlvl.SelectedIndex = .cbZlvl.Items.Count - 1
+                    .btnLoadReceiptToDB.PerformClick()
+                End With
+            End Sub)
+        WaitForMessage(Lang(79))
+        Run(Sub() LoadWindow().btnExit.PerformClick())
+    End Sub
+
+    ''' <summary>
+    ''' Puts the example Z file into the receipt folder, with the register's day marker when asked.
+    ''' </summary>
+    Public Shared Sub PutExampleZ(Optional ByVal WithDayMarker As Boolean = False)
+        File.Copy(Root & "Data/" & ExampleZ, Root & "Z/" & ExampleZ, True)
+        If WithDayMarker Then File.WriteAllText(Root & "Z/ArchiveZ.08-07-2012.ArchiveZ", "")
+    End Sub
+
+    Private Shared Function Rows(ByVal Sql As String) As String()
+        Return Query(Sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray
+    End Function
+
+    Private Shared Sub AssertExampleRows()
+        Assert.Equal({"1|2|1|2012-07-08|42|12|COCA COLA|2|5.00|1|1|0|5|12|2012-07-08 12:34|00000001|0|0|0|0",
+                      "1|2|1|2012-07-08|42|15|CHIPS|1|1.80|1|1|0|5|12|2012-07-08 12:34|00000001|0|0|0|0",
+                      "1|2|1|2012-07-08|42|20|BURGER|1|7.00|2|0|105|7|0|2012-07-08 13:05|00000002|0|0|2|1",
+                      "1|2|1|2012-07-08|42|31|WATER|1|0.00|0|0|105|7|0|2012-07-08 13:05|00000002|3|0|0|1",
+                      "1|2|1|2012-07-08|42|12|COCA COLA|3|7.50|1|3|0|9|21|2012-07-08 20:15|00000004|0|12|0|0",
+                      "1|2|1|2012-07-08|42|40|PIZZA|1|10.80|2|1|0|5|12|2012-07-08 21:30|00000005|0|0|1|0",
+                      "1|2|1|2012-07-08|42|42|PASTA|1|7.20|2|1|0|5|12|2012-07-08 21:30|00000005|0|0|1|0"},
+                     Rows("SELECT StoreNumber, POSNumber, ZLevel, date(ZDate), ZNum, ProductID, ProductName, Quantity, printf('%.2f', PriceWithVAT), VATnum, PaymentMethod, CustomerAcc, Waiter, MagneticKey, strftime('%Y-%m-%d %H:%M', ModifyPDate), OrderSN, FreeProductID, TableNum, DiscountID, CustomerCard + 0 FROM TablePurchased ORDER BY rowid"))
+        Assert.Equal({"1|2|1|2012-07-08|42|41|SALAD|1|6.00|0|5|12|2012-07-08 21:30|00000005|0"},
+                     Rows("SELECT StoreNumber, POSNumber, ZLvl, date(ZDate), ZNum, ProductID, ProductName, Quantity, printf('%.2f', FullPrice), CustomerAcc, Waiter, MagneticKey, strftime('%Y-%m-%d %H:%M', OrderDateTime), OrderSN, TableNum FROM TableDeleted"))
+        Assert.Equal({"1|2|1|2012-07-08|42|12|COCA COLA|1|2.50|0|5|12|2012-07-08 21:30|00000005|0|1"},
+                     Rows("SELECT StoreNumber, POSNumber, ZLvl, date(ZDate), ZNum, ProductID, ProductName, Quantity, printf('%.2f', FullPrice), CustomerAcc, Waiter, MagneticKey, strftime('%Y-%m-%d %H:%M', OrderDateTime), OrderSN, TableNum, Discarded FROM TableReturned"))
+        Assert.Equal({"2|42|1|2|1|2012-07-08|2|0|1.50|7|0|2012-07-08 13:05|00000002|0",
+                      "1|42|1|2|1|2012-07-08|2|1|2.00|5|12|2012-07-08 21:30|00000005|0"},
+                     Rows("SELECT DiscountID, ZNum, StoreNumber, POSNumber, ZLvl, date(ZDate), VATnum, PaymentMethod, printf('%.2f', FullPrice), Waiter, MagneticKey, strftime('%Y-%m-%d %H:%M', OrderDateTime), OrderSN, TableNum FROM TableDiscounts ORDER BY rowid"))
+    End Sub
+
+    <Fact>
+    Public Sub AZFileLoadedByHandGivesTheParsedRowsAndIsMoved()
+        ResetData()
+        PutExampleZ()
+        LoadByHand()
+        AssertExampleRows()
+        Assert.True(File.Exists(Root & "Already Loaded Zs/" & ExampleZ))
+        Assert.True(File.Exists(Root & "Backup/" & ExampleZ))
+        Assert.False(File.Exists(Root & "Z/" & ExampleZ))
+    End Sub
+
+    <Fact>
+    Public Sub ASecondLoadOfTheSameFileIsRecognisedAsAlreadyLoaded()
+        ResetData()
+        PutExampleZ()
+        LoadByHand()
+        PutExampleZ()
+        Run(Sub() MainWindow().btnLoadReceiptToDB.PerformClick())
+        Run(Sub()
+                With LoadWindow()
+                    .cbStoreNum.SelectedIndex = .cbStoreNum.Items.Count - 1
+                    .cbBoxNum.SelectedIndex = .cbBoxNum.Items.Count - 1
+                    .cbZlvl.SelectedIndex = .cbZlvl.Items.Count - 1
+                    .btnLoadReceiptToDB.PerformClick()
+                End With
+            End Sub)
+        ' Yes to "skip the files loaded before?" leaves nothing to load.
+        WaitForMessage(Lang(68))
+        WaitForMessage(Lang(44))
+        Assert.Equal(7, Query("SELECT * FROM TablePurchased").Rows.Count)
+        Run(Sub() LoadWindow().btnExit.PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub ClearingTheDatabaseKeepsTheProtectedTables()
+        ResetData()
+        Execute("INSERT INTO TablePurchased (ProductID) VALUES (1); INSERT INTO TableDiscounts (DiscountID) VALUES (1); INSERT INTO TableProducts (ProductID) VALUES (1); INSERT INTO TableCustomers (CustomerID) VALUES (1); INSERT INTO TableWaiters (WaiterID) VALUES (1);")
+        Run(Sub() MainWindow().btnLoadReceiptToDB.PerformClick())
+        Run(Sub() LoadWindow().btnClearDatabase.PerformClick())
+        WaitForMessage(Lang(52))
+        Assert.Equal({0, 0, 1, 1, 1}, {"TablePurchased", "TableDiscounts", "TableProducts", "TableCustomers", "TableWaiters"}.Select(Function(t) Query("SELECT * FROM " & t).Rows.Count))
+        Run(Sub() LoadWindow().btnExit.PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub LoadAllZsLoadsTheReceiptFolderWithTheLoadWindowNeverOpened()
+        [Stop]()
+        ResetData()
+        PutExampleZ(True)
+        Run(Sub() MainWindow().cmdLoadAllZs.PerformClick())
+        WaitUntil(Function() MainWindow().lblUnknownCmd.Text.StartsWith(Lang(56)))
+        AssertExampleRows()
+        Assert.True(File.Exists(Root & "Already Loaded Zs/" & ExampleZ))
+    End Sub
+
+    <Fact>
+    Public Sub TheScheduledAutoLoadLoadsTheDayAndRemembersWhen()
+        [Stop]()
+        ResetData()
+        PutExampleZ(True)
+        ' The check runs every half minute; here every four seconds, still longer than the load
+        ' sequence it starts. The day marker is of 8 July 2012; the shipped auto-load hour is 06:30.
+        Run(Sub() MainWindow().tmrAutoLoadCheckTime.Interval = 4000)
+        WaitUntil(Function() MainWindow().lblUnknownCmd.Text.StartsWith(Lang(56)))
+        AssertExampleRows()
+        Run(Sub() MainWindow().cmdLastAutoload.PerformClick())
+        WaitForMessage(New Date(2012, 7, 8, 6, 30, 0).ToLongDateString & " " & New Date(2012, 7, 8, 6, 30, 0).ToShortTimeString)
+    End Sub
+
+End Class
