@@ -58,7 +58,9 @@ Partial Public Class frmZStatisticsSelector
             ReDim TotalTaxPricePerStorePerPOSPerZNum(i)(0 To POSNumbersPerStoreDistinctLength(i) - 1)
             ReDim TotalInclVATPricePerStorePerPOSPerZNum(i)(0 To POSNumbersPerStoreDistinctLength(i) - 1)
             For u = 0 To POSNumbersPerStoreDistinctLength(i) - 1
-                ProdsPerStorePerPOS(i)(u) = (From Products In ProdsWithCertainStoreNum(i) Where Products.Item("POSNumber") = POSNumbersPerStoreDistinct(i)(u))
+                ' The queries stored here are read after this loop; each keeps its own copy of u.
+                Dim uCopy = u
+                ProdsPerStorePerPOS(i)(u) = (From Products In ProdsWithCertainStoreNum(i) Where Products.Item("POSNumber") = POSNumbersPerStoreDistinct(i)(uCopy))
                 ZNumDistinctPerStorePerPOS(i)(u) = (From Products In ProdsPerStorePerPOS(i)(u) Select Products.Item("ZNum")).Distinct().ToArray()
                 ' Z numbers are sorted so each register's Z blocks appear in ascending order.
                 ' Index c below refers to a position in this sorted array.
@@ -71,7 +73,8 @@ Partial Public Class frmZStatisticsSelector
                 ReDim TotalTaxPricePerStorePerPOSPerZNum(i)(u)(0 To ZNumDistinctPerStorePerPOS(i)(u).Length - 1)
                 ReDim TotalInclVATPricePerStorePerPOSPerZNum(i)(u)(0 To ZNumDistinctPerStorePerPOS(i)(u).Length - 1)
                 For c = 0 To ZNumDistinctPerStorePerPOS(i)(u).Length - 1
-                    ProdsPerStorePerPOSPerZNum(i)(u)(c) = (From Products In ProdsPerStorePerPOS(i)(u) Where Products.Item("ZNum") = ZNumDistinctPerStorePerPOS(i)(u)(c))
+                    Dim cCopy = c
+                    ProdsPerStorePerPOSPerZNum(i)(u)(c) = (From Products In ProdsPerStorePerPOS(i)(u) Where Products.Item("ZNum") = ZNumDistinctPerStorePerPOS(i)(uCopy)(cCopy))
                     VATNumsDistinctPerStorePerPOSPerZNum(i)(u)(c) = (From Products In ProdsPerStorePerPOSPerZNum(i)(u)(c) Select Products.Item("VATnum")).Distinct().ToArray()
                     ' VAT numbers are sorted so the VAT rows inside each Z block come out in
                     ' ascending order.

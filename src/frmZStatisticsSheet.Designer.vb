@@ -89,6 +89,7 @@ Partial Class frmZStatisticsSheet
         '
         'frmZStatisticsSheet
         '
+        Me.MinimumSize = New System.Drawing.Size(480, 320)
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(584, 361)

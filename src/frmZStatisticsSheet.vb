@@ -11,6 +11,8 @@ Public Class frmZStatisticsSheet
     Private Sub frmZStatisticsSheet_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ZStatisticsSheet_Language(Me)
         frmSkin(Me)
+        ' The callers size the sheet to its grid; it never gets smaller than the designer allows.
+        Size = New Size(Math.Max(Width, MinimumSize.Width), Math.Max(Height, MinimumSize.Height))
         UpdateCounters()
     End Sub
 
