@@ -202,8 +202,10 @@ Public Class frmWaiters
 
         For StoreIndex = 0 To (StoreNum.Count - 1)
             ' Store and register values are compared as strings, so a value stored as a number and
-            ' as text still groups together.
-            CashRegisterNumbersPurch(StoreIndex) = PurchProducts.Where(Function(prods) prods(glbPurchStoreNum).ToString = StoreNum(StoreIndex).ToString)
+            ' as text still groups together. The query is read after this loop, so it keeps its own
+            ' copy of the index.
+            Dim StoreIndexCopy = StoreIndex
+            CashRegisterNumbersPurch(StoreIndex) = PurchProducts.Where(Function(prods) prods(glbPurchStoreNum).ToString = StoreNum(StoreIndexCopy).ToString)
         Next
 
         '-Preparation - getting all cash register numbers
@@ -215,7 +217,8 @@ Public Class frmWaiters
         For StoreIndex = 0 To (StoreNum.Count - 1)
             ReDim Preserve CashRegNums(StoreIndex)(CashRegNum(StoreIndex).Length - 1)
             For CashRegIndex = 0 To (CashRegNum(StoreIndex).Length - 1)
-                CashRegNums(StoreIndex)(CashRegIndex) = From Prods In CashRegisterNumbersPurch(StoreIndex) Where Prods(glbPurchCashRegisterNum).ToString = CashRegNum(StoreIndex)(CashRegIndex).ToString
+                Dim StoreIndexCopy = StoreIndex, CashRegIndexCopy = CashRegIndex
+                CashRegNums(StoreIndex)(CashRegIndex) = From Prods In CashRegisterNumbersPurch(StoreIndex) Where Prods(glbPurchCashRegisterNum).ToString = CashRegNum(StoreIndexCopy)(CashRegIndexCopy).ToString
             Next
 
         Next
