@@ -46,6 +46,10 @@ Public Module TestProgram
         Catch ex As InvalidOperationException
             Exit Sub
         End Try
+        SyncLock Handled
+            ' A dialog that was closed and is shown again is answered again.
+            Handled.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
+        End SyncLock
         For Each Modal As Form In Forms.Where(Function(f) f.Modal AndAlso f.IsHandleCreated)
             SyncLock Handled
                 If Not Handled.Add(Modal) Then Continue For
@@ -86,6 +90,8 @@ Public Module TestProgram
             For Each LeftOpen As Form In Application.OpenForms.Cast(Of Form).ToArray
                 LeftOpen.Dispose()
             Next
+            ' A quit message that Application.Exit left behind would end the next start at once.
+            Application.DoEvents()
             Running = False
         Loop
     End Sub
