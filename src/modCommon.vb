@@ -382,15 +382,19 @@ Module modCommon
     End Sub
 
     ''' <summary>
-    ''' Opens a folder, document or web address: Exe with Arguments, or the document Exe itself in
-    ''' the shell when Arguments is "". A missing target, or a program that will not start, gives
-    ''' NotFoundMsg &amp; Exe &amp; WithArgsMsg &amp; Arguments.
+    ''' Opens a folder, document or web address: Exe with Arguments, or, when Arguments is "", the
+    ''' document Exe through the shell (strExplorerExe). A missing target, or a program that will not
+    ''' start, gives NotFoundMsg &amp; Exe &amp; WithArgsMsg &amp; Arguments.
     ''' </summary>
     Public Sub RunOpenDir(ByVal Exe As String, ByVal Arguments As String, ByVal Wait As Boolean, ByVal WorkingDir As String, ByVal NotFoundMsg As String, ByVal WithArgsMsg As String, ByVal Hidden As Boolean)
         Dim Target As String = If(Arguments = "", Exe, Arguments)
         Try
             If Not (Target.Contains("://") OrElse File.Exists(Target) OrElse Directory.Exists(Target)) Then Throw New FileNotFoundException(Target)
-            Dim Info As New ProcessStartInfo(Exe, Arguments) With {.UseShellExecute = (Arguments = ""), .WorkingDirectory = WorkingDir}
+            If Arguments = "" Then Arguments = Chr(34) & Exe & Chr(34) : Exe = strExplorerExe
+            ' Off Windows the argument line is read as a shell would, where "\" escapes; the paths take
+            ' the system's separator there.
+            If IO.Path.DirectorySeparatorChar = "/"c Then Arguments = Arguments.Replace("\", "/")
+            Dim Info As New ProcessStartInfo(Exe, Arguments) With {.UseShellExecute = False, .WorkingDirectory = WorkingDir}
             Dim Started As Process = Process.Start(Info)
             If Wait AndAlso Started IsNot Nothing Then Started.WaitForExit()
         Catch ex As Exception
