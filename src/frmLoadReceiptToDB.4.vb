@@ -313,10 +313,6 @@ Partial Public Class frmLoadReceiptToDB
                                     ' negative amount in the file is stored as positive.
                                     iSFDiscount = Mid(A_ProductsList(y), 3, 4)
 
-                                    ' DiscountID gets an entry for every X line, whichever branch
-                                    ' below handles it.
-                                    DiscountID.Add(CStr(iSFDiscount))
-
                                     dDiscountAmount = Math.Abs(CDbl(Mid(A_ProductsList(y), 33, 11).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)))
 
                                     ' ****************************
@@ -343,6 +339,7 @@ Partial Public Class frmLoadReceiptToDB
 
                                         newFullPrice = 0
                                         AllItemFullPrice.Add(dDiscountAmount)
+                                        DiscountID.Add(CStr(iSFDiscount))
 
                                         Discount.Add(findVAT)
 
@@ -351,9 +348,6 @@ Partial Public Class frmLoadReceiptToDB
                                             newFullPrice += CDec(FullPriceList(z).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                                         Next
 
-                                        If dDiscountAmount = 0 Then
-                                            dDiscountAmount = 1
-                                        End If
                                         ' This is Double divided by Decimal, which gives a Double.
                                         ' With no items read yet, newFullPrice is 0 and the share
                                         ' becomes infinity rather than an exception, and the loop
@@ -364,10 +358,11 @@ Partial Public Class frmLoadReceiptToDB
 
                                             ItemFreeProductID(r) = iSFDiscount
 
-                                            ' The "n2" format uses the current culture, including
-                                            ' group separators. The scaled price goes back into
-                                            ' the list as text with two decimals.
-                                            FullPriceList(r) = String.Format("{0:n2}", CDbl(FullPriceList(r).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)) * (1 - iPercent))
+                                            ' The "F2" format uses the current culture's decimal
+                                            ' separator and no group separator, so the text reads
+                                            ' back as the same number. The scaled price goes back
+                                            ' into the list as text with two decimals.
+                                            FullPriceList(r) = String.Format("{0:F2}", CDbl(FullPriceList(r).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)) * (1 - iPercent))
 
                                         Next
 
@@ -377,8 +372,7 @@ Partial Public Class frmLoadReceiptToDB
                                     ElseIf iSFDiscount = ProductDiscountNum(POSKindNum) OrElse iSFDiscount = PriceDiscountNum(POSKindNum) Then
                                         ' A product or price discount applies only to the last A
                                         ' item on the receipt, and only when that item's VAT code
-                                        ' is 1 or 2. Otherwise no amount or VAT is recorded for
-                                        ' it, although DiscountID has already received its entry.
+                                        ' is 1 or 2. Otherwise nothing is recorded for it.
                                         If ProductVATList.Count > 0 AndAlso (CInt(ProductVATList(ProductVATList.Count - 1)) = 1 OrElse CInt(ProductVATList(ProductVATList.Count - 1)) = 2) Then
                                             ItemFreeProductID(ItemFreeProductID.Count - 1) = iSFDiscount
                                             ' The string price is converted to a number, reduced
@@ -387,6 +381,7 @@ Partial Public Class frmLoadReceiptToDB
                                             FullPriceList(FullPriceList.Count - 1) = FullPriceList(FullPriceList.Count - 1).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator) - dDiscountAmount
 
                                             AllItemFullPrice.Add(dDiscountAmount)
+                                            DiscountID.Add(CStr(iSFDiscount))
                                             Discount.Add(ProductVATList(ProductVATList.Count - 1))
 
                                         End If
@@ -394,6 +389,7 @@ Partial Public Class frmLoadReceiptToDB
                                         ' Other discount numbers leave item prices unchanged and
                                         ' are recorded with VAT "0".
                                         AllItemFullPrice.Add(dDiscountAmount)
+                                        DiscountID.Add(CStr(iSFDiscount))
                                         Discount.Add("0")
                                     End If
 

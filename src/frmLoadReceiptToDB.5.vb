@@ -35,6 +35,7 @@ Partial Public Class frmLoadReceiptToDB
         gbReceiptsPath.Enabled = True
         gbSettings.Enabled = True
         gbTimePeriod.Enabled = True
+        chkTimePeriod.Enabled = True
 
         frmMain.CommandAutoLoad = False
         frmMain.pbAutoLoad.Visible = False
@@ -477,9 +478,7 @@ Partial Public Class frmLoadReceiptToDB
         '										Form: frmLoadReceiptToDB
         ' - Button: btnBrowse - Label: ReceiptPath
         ' --------------------------------------------------------------------------------------------------------------
-        fbdReceiptsPath.ShowDialog()
-
-        If fbdReceiptsPath.SelectedPath IsNot Nothing Then
+        If fbdReceiptsPath.ShowDialog() = DialogResult.OK Then
             txtReceiptPath.Text = fbdReceiptsPath.SelectedPath
             ' The watcher follows the picked folder.
             fswFiles.Path = txtReceiptPath.Text

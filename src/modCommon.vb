@@ -166,7 +166,8 @@ Module modCommon
     ''' program when it is moved.
     ''' </summary>
     Public Function doUnresolveWildNames(ByVal Path As String) As String
-        If Path.StartsWith(strRoot, StringComparison.OrdinalIgnoreCase) Then Return "%ProgramDir%\" & Path.Substring(strRoot.Length)
+        Dim ProgramDir As String = doProperPathName(strRoot)
+        If Path.StartsWith(ProgramDir, StringComparison.OrdinalIgnoreCase) Then Return "%ProgramDir%\" & Path.Substring(ProgramDir.Length)
         Return Path
     End Function
 

@@ -131,4 +131,23 @@ Public Class LoadingTests
         WaitForMessage(New Date(2012, 7, 8, 6, 30, 0).ToLongDateString & " " & New Date(2012, 7, 8, 6, 30, 0).ToShortTimeString)
     End Sub
 
+    <Fact>
+    Public Sub DiscountsKeepTheirOwnNumbersAndAmountsInAnyCulture()
+        ResetData()
+        File.Copy(Root & "Data/00010031_20120709.txt", Root & "Z/00010031_20120709.txt", True)
+        ' A culture whose group separator is "." (the load runs on a worker thread).
+        Dim Culture As Globalization.CultureInfo = Globalization.CultureInfo.DefaultThreadCurrentCulture
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            LoadByHand()
+        Finally
+            Globalization.CultureInfo.DefaultThreadCurrentCulture = Culture
+        End Try
+        ' A whole-receipt discount of 0.00 leaves the prices; one of 120.00 takes 10% off 1200.00.
+        Assert.Equal({"50|1100.00|1", "51|20.00|1", "60|4.00|0", "70|1080.00|1"}, Rows("SELECT ProductID, printf('%.2f', PriceWithVAT), DiscountID FROM TablePurchased ORDER BY rowid"))
+        ' A product discount that does not apply (VAT 3) is not recorded, and the next discount
+        ' keeps its own number.
+        Assert.Equal({"1|0.00|2", "7|0.50|0", "1|120.00|2"}, Rows("SELECT DiscountID, printf('%.2f', FullPrice), VATnum FROM TableDiscounts ORDER BY rowid"))
+    End Sub
+
 End Class
