@@ -44,11 +44,11 @@ Partial Public Class frmMain
     Private Sub mnuDBdir_Click(sender As System.Object, e As System.EventArgs) Handles mniDatabaseDir.Click
         ' strSettings entries hold the whole "018DataBaseDir=value" line, so the key's length is
         ' cut off to get the value. "default" matches in any case and means strDatabaseDir; any
-        ' other value is opened as a path.
+        ' other value names the database file, whose folder is opened.
         If strSettings(18).Substring("018DataBaseDir=".Length).ToLower = "default" Then
             RunOpenDir(strExplorerExe, strDatabaseDir, False, "", "Cannot find the specified file: ", " with arguments: ", False)
         Else
-            RunOpenDir(strExplorerExe, strSettings(18).Substring("018DataBaseDir=".Length), False, "", "Cannot find the specified file: ", " with arguments: ", False)
+            RunOpenDir(strExplorerExe, GetFolder(DataBaseFile), False, "", "Cannot find the specified file: ", " with arguments: ", False)
         End If
     End Sub
 
