@@ -10,15 +10,17 @@ Public Class LoadingTests
         Return Ultra_PoS.My.MyProject.Forms.frmLoadReceiptToDB
     End Function
 
-    Private Shared Function Lang(ByVal Index As Integer) As String
-        Return File.ReadAllLines(Root & "Language/English/frmLoadReceiptToDB.lng")(Index)
-    End Function
-
     ''' <summary>
     ''' Opens the load window from the main window, picks the last entry (all) of store, register
     ''' and level, and loads; waits for the end message.
     ''' </summary>
     Public Shared Sub LoadByHand()
+        PickAllAndLoad()
+        WaitForMessage(Lang("frmLoadReceiptToDB", 79))
+        Run(Sub() LoadWindow().btnExit.PerformClick())
+    End Sub
+
+    Private Shared Sub PickAllAndLoad()
         Run(Sub() MainWindow().btnLoadReceiptToDB.PerformClick())
         Run(Sub()
                 With LoadWindow()
@@ -28,8 +30,6 @@ Public Class LoadingTests
                     .btnLoadReceiptToDB.PerformClick()
                 End With
             End Sub)
-        WaitForMessage(Lang(79))
-        Run(Sub() LoadWindow().btnExit.PerformClick())
     End Sub
 
     ''' <summary>
@@ -79,18 +79,10 @@ Public Class LoadingTests
         PutExampleZ()
         LoadByHand()
         PutExampleZ()
-        Run(Sub() MainWindow().btnLoadReceiptToDB.PerformClick())
-        Run(Sub()
-                With LoadWindow()
-                    .cbStoreNum.SelectedIndex = .cbStoreNum.Items.Count - 1
-                    .cbBoxNum.SelectedIndex = .cbBoxNum.Items.Count - 1
-                    .cbZlvl.SelectedIndex = .cbZlvl.Items.Count - 1
-                    .btnLoadReceiptToDB.PerformClick()
-                End With
-            End Sub)
+        PickAllAndLoad()
         ' Yes to "skip the files loaded before?" leaves nothing to load.
-        WaitForMessage(Lang(68))
-        WaitForMessage(Lang(44))
+        WaitForMessage(Lang("frmLoadReceiptToDB", 68))
+        WaitForMessage(Lang("frmLoadReceiptToDB", 44))
         Assert.Equal(7, Query("SELECT * FROM TablePurchased").Rows.Count)
         Run(Sub() LoadWindow().btnExit.PerformClick())
     End Sub
@@ -101,7 +93,7 @@ Public Class LoadingTests
         Execute("INSERT INTO TablePurchased (ProductID) VALUES (1); INSERT INTO TableDiscounts (DiscountID) VALUES (1); INSERT INTO TableProducts (ProductID) VALUES (1); INSERT INTO TableCustomers (CustomerID) VALUES (1); INSERT INTO TableWaiters (WaiterID) VALUES (1);")
         Run(Sub() MainWindow().btnLoadReceiptToDB.PerformClick())
         Run(Sub() LoadWindow().btnClearDatabase.PerformClick())
-        WaitForMessage(Lang(52))
+        WaitForMessage(Lang("frmLoadReceiptToDB", 52))
         Assert.Equal({0, 0, 1, 1, 1}, {"TablePurchased", "TableDiscounts", "TableProducts", "TableCustomers", "TableWaiters"}.Select(Function(t) Query("SELECT * FROM " & t).Rows.Count))
         Run(Sub() LoadWindow().btnExit.PerformClick())
     End Sub
@@ -112,7 +104,7 @@ Public Class LoadingTests
         ResetData()
         PutExampleZ(True)
         Run(Sub() MainWindow().cmdLoadAllZs.PerformClick())
-        WaitUntil(Function() MainWindow().lblUnknownCmd.Text.StartsWith(Lang(56)))
+        WaitUntil(Function() MainWindow().lblUnknownCmd.Text.StartsWith(Lang("frmLoadReceiptToDB", 56)))
         AssertExampleRows()
         Assert.True(File.Exists(Root & "Already Loaded Zs/" & ExampleZ))
     End Sub
@@ -125,7 +117,7 @@ Public Class LoadingTests
         ' The check runs every half minute; here every four seconds, still longer than the load
         ' sequence it starts. The day marker is of 8 July 2012; the shipped auto-load hour is 06:30.
         Run(Sub() MainWindow().tmrAutoLoadCheckTime.Interval = 4000)
-        WaitUntil(Function() MainWindow().lblUnknownCmd.Text.StartsWith(Lang(56)))
+        WaitUntil(Function() MainWindow().lblUnknownCmd.Text.StartsWith(Lang("frmLoadReceiptToDB", 56)))
         AssertExampleRows()
         Run(Sub() MainWindow().cmdLastAutoload.PerformClick())
         WaitForMessage(New Date(2012, 7, 8, 6, 30, 0).ToLongDateString & " " & New Date(2012, 7, 8, 6, 30, 0).ToShortTimeString)

@@ -5,10 +5,6 @@
 <Collection("Program")>
 Public Class MainWindowTests
 
-    Private Shared Function Lang(ByVal Form As String, ByVal Index As Integer) As String
-        Return File.ReadAllLines(Root & "Language/English/" & Form & ".lng")(Index)
-    End Function
-
     Private Shared Function Forms() As Ultra_PoS.My.MyProject.MyForms
         Return Ultra_PoS.My.MyProject.Forms
     End Function

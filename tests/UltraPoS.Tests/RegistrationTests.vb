@@ -8,10 +8,6 @@ Imports Microsoft.Win32
 <Collection("Program")>
 Public Class RegistrationTests
 
-    Private Shared Function Lang(ByVal Form As String, ByVal Index As Integer) As String
-        Return File.ReadAllLines(Root & "Language/English/" & Form & ".lng")(Index)
-    End Function
-
     ''' <summary>
     ''' A one-message SMTP server on 127.0.0.1: it takes what a client sends and gives back the
     ''' message text it received.

@@ -4,10 +4,6 @@
 <Collection("Program")>
 Public Class SettingsTests
 
-    Private Shared Function Lang(ByVal Form As String, ByVal Index As Integer) As String
-        Return File.ReadAllLines(Root & "Language/English/" & Form & ".lng")(Index)
-    End Function
-
     Private Shared Function Rows(ByVal Table As String) As Integer
         Return Query("SELECT * FROM " & Table).Rows.Count
     End Function

@@ -29,17 +29,19 @@ Public Class StatisticsTests
 
     ''' <summary>
     ''' Opens a report's selector from its main window button, lets Prepare set its filters, shows
-    ''' the report and gives the rows of its sheet.
+    ''' the report and gives the rows of its sheet; none when the selector finds no receipts.
     ''' </summary>
     Private Shared Function Report(ByVal Button As Func(Of frmMain, Button), Optional ByVal Prepare As Action(Of frmZStatisticsSelector) = Nothing) As String()
         Dim SheetsBefore As Integer = Run(Function() Application.OpenForms.OfType(Of frmZStatisticsSheet).Count)
+        Dim MessagesBefore As Integer = Messages.Count
         Run(Sub() Button(MainWindow()).PerformClick())
         Run(Sub()
                 Dim Selector As frmZStatisticsSelector = Application.OpenForms.OfType(Of frmZStatisticsSelector).Last
                 If Prepare IsNot Nothing Then Prepare(Selector)
                 Selector.btnNext.PerformClick()
             End Sub)
-        WaitUntil(Function() Application.OpenForms.OfType(Of frmZStatisticsSheet).Count > SheetsBefore)
+        WaitUntil(Function() Application.OpenForms.OfType(Of frmZStatisticsSheet).Count > SheetsBefore OrElse Messages.Count > MessagesBefore)
+        If Messages.Count > MessagesBefore Then Return New String() {}
         Return Run(AddressOf LastSheetRows)
     End Function
 
@@ -119,7 +121,7 @@ Public Class StatisticsTests
     <Fact>
     Public Sub TheFreeProductsReportListsTheFreeItemsPerKind()
         Dim Rows() As String = Report(Function(Main) Main.btnFreeProductStat, AddressOf ReceiptsOfTheDay)
-        Dim Kind3 As String = File.ReadAllLines(Root & "Language/English/frmMain.lng")(57)
+        Dim Kind3 As String = Lang("frmMain", 57)
         Assert.Contains("Free product kind:|" & Kind3, Rows)
         Assert.Contains("31|WATER|1|" & Money(0), Rows)
         Assert.DoesNotContain(Rows, Function(r) r.StartsWith("12|"))
@@ -137,22 +139,13 @@ Public Class StatisticsTests
     End Sub
 
     ''' <summary>
-    ''' The product IDs of a products report of the day with the filters Prepare sets; none when the
-    ''' selector finds no receipts.
+    ''' The product IDs of a products report of the day with the filters Prepare sets.
     ''' </summary>
     Private Shared Function ProductIDs(ByVal Prepare As Action(Of frmZStatisticsSelector)) As String()
-        Dim SheetsBefore As Integer = Run(Function() Application.OpenForms.OfType(Of frmZStatisticsSheet).Count)
-        Dim MessagesBefore As Integer = Messages.Count
-        Run(Sub() MainWindow().btnProductsStat.PerformClick())
-        Run(Sub()
-                Dim Selector As frmZStatisticsSelector = Application.OpenForms.OfType(Of frmZStatisticsSelector).Last
-                ReceiptsOfTheDay(Selector)
-                Prepare(Selector)
-                Selector.btnNext.PerformClick()
-            End Sub)
-        WaitUntil(Function() Application.OpenForms.OfType(Of frmZStatisticsSheet).Count > SheetsBefore OrElse Messages.Count > MessagesBefore)
-        If Messages.Count > MessagesBefore Then Return New String() {}
-        Return Run(AddressOf LastSheetRows).SkipWhile(Function(r) r <> "Product ID|Product name|Quantity|Amount").Skip(1).Select(Function(r) r.Split("|"c)(0)).Where(Function(ID) ID <> "Total:").ToArray
+        Return Report(Function(Main) Main.btnProductsStat, Sub(Selector)
+                                                               ReceiptsOfTheDay(Selector)
+                                                               Prepare(Selector)
+                                                           End Sub).SkipWhile(Function(r) r <> "Product ID|Product name|Quantity|Amount").Skip(1).Select(Function(r) r.Split("|"c)(0)).Where(Function(ID) ID <> "Total:").ToArray
     End Function
 
     Private Shared Sub SingleValue(ByVal Selector As frmZStatisticsSelector, ByVal Slot As Integer, ByVal Value As Integer)

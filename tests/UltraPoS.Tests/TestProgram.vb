@@ -219,6 +219,13 @@ Public Module TestProgram
     End Sub
 
     ''' <summary>
+    ''' Text Index of a form's English language file.
+    ''' </summary>
+    Public Function Lang(ByVal Form As String, ByVal Index As Integer) As String
+        Return File.ReadAllLines(Root & "Language/English/" & Form & ".lng")(Index)
+    End Function
+
+    ''' <summary>
     ''' Runs a statement on the program's database directly.
     ''' </summary>
     Public Sub Execute(ByVal Sql As String)

@@ -8,10 +8,6 @@ Public Class WaitersTests
         Return Ultra_PoS.My.MyProject.Forms.frmWaiters
     End Function
 
-    Private Shared Function Lang(ByVal Index As Integer) As String
-        Return File.ReadAllLines(Root & "Language/English/frmWaiters.lng")(Index)
-    End Function
-
     Private Shared Function Shifts() As String()
         Return Query("SELECT WaiterID, strftime('%Y-%m-%d %H:%M', BeginTime), strftime('%Y-%m-%d %H:%M', EndTime), BreakTime FROM TableWaiters ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray
     End Function
@@ -24,7 +20,7 @@ Public Class WaitersTests
     <Fact>
     Public Sub TheServersButtonOpensTheWindowForEditions3And5Only()
         Run(Sub() MainWindow().btnServerStat.PerformClick())
-        WaitForMessage(File.ReadAllLines(Root & "Language/English/frmMain.lng")(78) & " (Unregistered)")
+        WaitForMessage(Lang("frmMain", 78) & " (Unregistered)")
         Assert.False(Run(Function() Application.OpenForms.OfType(Of frmWaiters).Any))
         ' The test's own code gives the edition; no setting can.
         Run(Sub() EditionNum = 3)
@@ -47,7 +43,7 @@ Public Class WaitersTests
                 Window().nudBreakTime.Value = 30
                 Window().mniSaveItem.PerformClick()
             End Sub)
-        WaitForMessage(Lang(5))
+        WaitForMessage(Lang("frmWaiters", 5))
         Dim Day As String = Today.ToString("yyyy-MM-dd")
         Assert.Equal({"5|" & Day & " 10:00|" & Day & " 22:00|30"}, Shifts())
         Run(Sub()
@@ -80,11 +76,11 @@ Public Class WaitersTests
             End Sub)
         WaitUntil(Function() Application.OpenForms.OfType(Of frmZStatisticsSheet).Count > SheetsBefore)
         Dim Rows() As String = Run(Function() CType(Application.OpenForms.OfType(Of frmZStatisticsSheet).Last.dgvDataGrid.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray).TrimEnd("|"c)).ToArray)
-        Assert.Contains(Lang(23) & "|5", Rows)
-        Assert.Contains(Lang(20) & "|11h30m", Rows)
-        Assert.Contains(Lang(21) & "|0h30m", Rows)
-        Assert.Contains(Lang(24) & "|2", Rows)
-        Assert.Contains(Lang(25) & "|" & String.Format("{0:n2}€", 24.8), Rows)
+        Assert.Contains(Lang("frmWaiters", 23) & "|5", Rows)
+        Assert.Contains(Lang("frmWaiters", 20) & "|11h30m", Rows)
+        Assert.Contains(Lang("frmWaiters", 21) & "|0h30m", Rows)
+        Assert.Contains(Lang("frmWaiters", 24) & "|2", Rows)
+        Assert.Contains(Lang("frmWaiters", 25) & "|" & String.Format("{0:n2}€", 24.8), Rows)
     End Sub
 
 End Class
