@@ -92,8 +92,8 @@ Module modCommon
 #Region "FILES"
 
     ''' <summary>
-    ''' Reads a text file to its end, one element per line (line 0 is element 0). Only the mode
-    ''' "ReadToEnd" exists; errors reach the caller.
+    ''' Reads a text file to its end, one element per line (line 0 is element 0); errors reach the
+    ''' caller. The callers always pass "ReadToEnd", False, 1, which change nothing.
     ''' </summary>
     Public Sub ReadFile(ByVal Path As String, ByRef Lines As String(), ByVal Mode As String, ByVal ShowErrors As Boolean, ByVal Tries As Integer)
         Lines = File.ReadAllLines(Path)
@@ -110,7 +110,7 @@ Module modCommon
 
     ''' <summary>
     ''' Writes the lines with the given encoding; "Write" replaces the file, anything else appends.
-    ''' The folder is made when it is missing.
+    ''' The folder is made when it is missing. The last four arguments change nothing.
     ''' </summary>
     Public Sub WriteText(ByVal Path As String, ByVal Lines As String(), ByVal Enc As Encoding, ByVal Mode As String, ByVal ShowErrors As Boolean, ByVal Tries As Integer, ByVal Append As Boolean, ByVal StartLine As Integer)
         Directory.CreateDirectory(GetFolder(Path))
