@@ -42,7 +42,7 @@ Partial Class frmAbout
         '
         Me.lblTitle.Location = New System.Drawing.Point(12, 12)
         Me.lblTitle.Name = "lblTitle"
-        Me.lblTitle.Size = New System.Drawing.Size(460, 13)
+        Me.lblTitle.Size = New System.Drawing.Size(560, 13)
         Me.lblTitle.TabIndex = 0
         Me.lblTitle.Text = "Title:"
         '
@@ -50,7 +50,7 @@ Partial Class frmAbout
         '
         Me.lblProductName.Location = New System.Drawing.Point(12, 30)
         Me.lblProductName.Name = "lblProductName"
-        Me.lblProductName.Size = New System.Drawing.Size(460, 13)
+        Me.lblProductName.Size = New System.Drawing.Size(560, 13)
         Me.lblProductName.TabIndex = 1
         Me.lblProductName.Text = "ProductName:"
         '
@@ -58,7 +58,7 @@ Partial Class frmAbout
         '
         Me.lblVersion.Location = New System.Drawing.Point(12, 48)
         Me.lblVersion.Name = "lblVersion"
-        Me.lblVersion.Size = New System.Drawing.Size(460, 13)
+        Me.lblVersion.Size = New System.Drawing.Size(560, 13)
         Me.lblVersion.TabIndex = 2
         Me.lblVersion.Text = "Version:"
         '
@@ -66,7 +66,7 @@ Partial Class frmAbout
         '
         Me.lblCompanyName.Location = New System.Drawing.Point(12, 66)
         Me.lblCompanyName.Name = "lblCompanyName"
-        Me.lblCompanyName.Size = New System.Drawing.Size(460, 13)
+        Me.lblCompanyName.Size = New System.Drawing.Size(560, 13)
         Me.lblCompanyName.TabIndex = 3
         Me.lblCompanyName.Text = "CompanyName:"
         '
@@ -74,7 +74,7 @@ Partial Class frmAbout
         '
         Me.lblCopyright.Location = New System.Drawing.Point(12, 84)
         Me.lblCopyright.Name = "lblCopyright"
-        Me.lblCopyright.Size = New System.Drawing.Size(460, 13)
+        Me.lblCopyright.Size = New System.Drawing.Size(560, 13)
         Me.lblCopyright.TabIndex = 4
         Me.lblCopyright.Text = "Copyright:"
         '
@@ -82,7 +82,7 @@ Partial Class frmAbout
         '
         Me.lblTrademark.Location = New System.Drawing.Point(12, 102)
         Me.lblTrademark.Name = "lblTrademark"
-        Me.lblTrademark.Size = New System.Drawing.Size(460, 13)
+        Me.lblTrademark.Size = New System.Drawing.Size(560, 13)
         Me.lblTrademark.TabIndex = 5
         Me.lblTrademark.Text = "Trademark:"
         '
@@ -90,7 +90,7 @@ Partial Class frmAbout
         '
         Me.lblAssemblyName.Location = New System.Drawing.Point(12, 120)
         Me.lblAssemblyName.Name = "lblAssemblyName"
-        Me.lblAssemblyName.Size = New System.Drawing.Size(460, 13)
+        Me.lblAssemblyName.Size = New System.Drawing.Size(560, 13)
         Me.lblAssemblyName.TabIndex = 6
         Me.lblAssemblyName.Text = "AssemblyName:"
         '
@@ -98,7 +98,7 @@ Partial Class frmAbout
         '
         Me.lblDirectoryPath.Location = New System.Drawing.Point(12, 138)
         Me.lblDirectoryPath.Name = "lblDirectoryPath"
-        Me.lblDirectoryPath.Size = New System.Drawing.Size(460, 13)
+        Me.lblDirectoryPath.Size = New System.Drawing.Size(560, 13)
         Me.lblDirectoryPath.TabIndex = 7
         Me.lblDirectoryPath.Text = "DirectoryPath:"
         '
@@ -106,7 +106,7 @@ Partial Class frmAbout
         '
         Me.lblWorkingSet.Location = New System.Drawing.Point(12, 156)
         Me.lblWorkingSet.Name = "lblWorkingSet"
-        Me.lblWorkingSet.Size = New System.Drawing.Size(460, 13)
+        Me.lblWorkingSet.Size = New System.Drawing.Size(560, 13)
         Me.lblWorkingSet.TabIndex = 8
         Me.lblWorkingSet.Text = "WorkingSet:"
         '
@@ -114,7 +114,7 @@ Partial Class frmAbout
         '
         Me.lblHash.Location = New System.Drawing.Point(12, 174)
         Me.lblHash.Name = "lblHash"
-        Me.lblHash.Size = New System.Drawing.Size(460, 13)
+        Me.lblHash.Size = New System.Drawing.Size(560, 13)
         Me.lblHash.TabIndex = 9
         Me.lblHash.Text = "Hash:"
         '
@@ -122,7 +122,7 @@ Partial Class frmAbout
         '
         Me.lblUser.Location = New System.Drawing.Point(12, 192)
         Me.lblUser.Name = "lblUser"
-        Me.lblUser.Size = New System.Drawing.Size(460, 13)
+        Me.lblUser.Size = New System.Drawing.Size(560, 13)
         Me.lblUser.TabIndex = 10
         Me.lblUser.Text = "User:"
         '
@@ -130,7 +130,7 @@ Partial Class frmAbout
         '
         Me.lblLicense.Location = New System.Drawing.Point(12, 210)
         Me.lblLicense.Name = "lblLicense"
-        Me.lblLicense.Size = New System.Drawing.Size(460, 13)
+        Me.lblLicense.Size = New System.Drawing.Size(560, 13)
         Me.lblLicense.TabIndex = 11
         Me.lblLicense.Text = "License:"
         '
@@ -138,15 +138,16 @@ Partial Class frmAbout
         '
         Me.txtCredits.Multiline = True
         Me.txtCredits.ReadOnly = True
+        Me.txtCredits.TabStop = False
         Me.txtCredits.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtCredits.Location = New System.Drawing.Point(12, 234)
         Me.txtCredits.Name = "txtCredits"
-        Me.txtCredits.Size = New System.Drawing.Size(460, 120)
+        Me.txtCredits.Size = New System.Drawing.Size(560, 120)
         Me.txtCredits.TabIndex = 12
         '
         'cmdExit
         '
-        Me.cmdExit.Location = New System.Drawing.Point(397, 364)
+        Me.cmdExit.Location = New System.Drawing.Point(497, 364)
         Me.cmdExit.Name = "cmdExit"
         Me.cmdExit.Size = New System.Drawing.Size(75, 23)
         Me.cmdExit.TabIndex = 13
@@ -160,7 +161,7 @@ Partial Class frmAbout
         Me.MaximizeBox = False
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(484, 399)
+        Me.ClientSize = New System.Drawing.Size(584, 399)
         Me.Controls.Add(Me.cmdExit)
         Me.Controls.Add(Me.txtCredits)
         Me.Controls.Add(Me.lblLicense)

@@ -21,7 +21,7 @@ Public Class frmAbout
             lblTrademark.Text &= " " & .Trademark
             lblAssemblyName.Text &= " " & .AssemblyName
             lblDirectoryPath.Text &= " " & .DirectoryPath
-            lblWorkingSet.Text &= " " & String.Format("{0:n0} KB", Environment.WorkingSet / 1024)
+            lblWorkingSet.Text &= " " & String.Format("{0:n0} KB", Process.GetCurrentProcess.WorkingSet64 / 1024)
         End With
         Using Sha As SHA256 = SHA256.Create
             lblHash.Text &= " " & BitConverter.ToString(Sha.ComputeHash(File.ReadAllBytes(GetType(frmAbout).Assembly.Location))).Replace("-", "")

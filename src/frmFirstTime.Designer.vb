@@ -30,6 +30,7 @@ Partial Class frmFirstTime
         '
         Me.txtWelcome.Multiline = True
         Me.txtWelcome.ReadOnly = True
+        Me.txtWelcome.TabStop = False
         Me.txtWelcome.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtWelcome.Location = New System.Drawing.Point(12, 12)
         Me.txtWelcome.Name = "txtWelcome"

@@ -40,6 +40,7 @@ Partial Class frmHelp
         '
         Me.txtCommandsHelp.Multiline = True
         Me.txtCommandsHelp.ReadOnly = True
+        Me.txtCommandsHelp.TabStop = False
         Me.txtCommandsHelp.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtCommandsHelp.Location = New System.Drawing.Point(12, 25)
         Me.txtCommandsHelp.Name = "txtCommandsHelp"

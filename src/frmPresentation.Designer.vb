@@ -33,6 +33,7 @@ Partial Class frmPresentation
         '
         Me.txtPage.Multiline = True
         Me.txtPage.ReadOnly = True
+        Me.txtPage.TabStop = False
         Me.txtPage.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtPage.Location = New System.Drawing.Point(12, 12)
         Me.txtPage.Name = "txtPage"

@@ -211,6 +211,7 @@ Partial Class frmRegister
         '
         Me.txtAssurance.Multiline = True
         Me.txtAssurance.ReadOnly = True
+        Me.txtAssurance.TabStop = False
         Me.txtAssurance.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtAssurance.Location = New System.Drawing.Point(12, 298)
         Me.txtAssurance.Name = "txtAssurance"
