@@ -4,7 +4,6 @@
 ' The connection string's "Data Source" names the file; the provider and password parts are
 ' ignored. The Access syntax of the program's SQL is turned into SQLite's before it runs:
 ' #m/d/yyyy# and #m/d/yyyy h:m# date literals, "double-quoted" strings and True/False.
-Imports System.Data.Common
 Imports System.Globalization
 Imports System.Text
 Imports System.Text.RegularExpressions
@@ -34,12 +33,6 @@ Namespace Global.System.Data.OleDb
                 Dim Source As Match = Regex.Match(value, "Data Source\s*=\s*([^;]*)", RegexOptions.IgnoreCase)
                 Inner.ConnectionString = "Data Source=" & Source.Groups(1).Value.Trim.Replace("\", "/") & ";Version=3;FailIfMissing=True"
             End Set
-        End Property
-
-        Public ReadOnly Property State As ConnectionState
-            Get
-                Return Inner.State
-            End Get
         End Property
 
         Public Sub Open()
