@@ -143,7 +143,9 @@ Partial Public Class frmLoadReceiptToDB
                         MsgBox(strLanguage_LoadReceiptToDB(73) & vbCrLf & strLanguage_LoadReceiptToDB(74), MsgBoxStyle.Information)
                     End If
 
-                    fswFiles.Path = txtReceiptPath.Text
+                    ' The watcher gets the folder with the system's separators, as it watches the
+                    ' file system directly.
+                    fswFiles.Path = doProperPathName(txtReceiptPath.Text)
                     Call LoadStoreNumbersValues(Me)
 
                     If strSettings(16).Substring(Len("016DataBaseType=")) <> "" Then 'Load DB type

@@ -88,10 +88,12 @@ Partial Public Class frmLoadReceiptToDB
             End If
         End If
 
-        ' The main form's load buttons are re-enabled whatever the outcome.
+        ' The main form's load buttons are re-enabled whatever the outcome, and an auto-load is
+        ' over, so a load window opened by hand announces file changes again.
         frmMain.btnLoadReceiptToDB.Text = frmMain.strLanguage_Main(65)
         frmMain.btnLoadReceiptToDB.Enabled = True
         frmMain.cmdLoadAllZs.Enabled = True
+        glbAutoLoadToDbInProgress = False
     End Sub
 
 	Private Sub btnClearDatabase_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClearDatabase.Click
@@ -481,7 +483,7 @@ Partial Public Class frmLoadReceiptToDB
         If fbdReceiptsPath.ShowDialog() = DialogResult.OK Then
             txtReceiptPath.Text = fbdReceiptsPath.SelectedPath
             ' The watcher follows the picked folder.
-            fswFiles.Path = txtReceiptPath.Text
+            fswFiles.Path = doProperPathName(txtReceiptPath.Text)
 
             ReadFile(strSettingsIni, strSettings, "ReadToEnd", False, 1)
             ' The picked folder is written to the settings only when remembering is selected.

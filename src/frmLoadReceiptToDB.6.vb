@@ -324,7 +324,7 @@ Partial Public Class frmLoadReceiptToDB
         'Read Only Settings again to restore strZPath
         Call RestoreZpath(Me)
         'Reset FileSystemWatcher to Update Receipts List
-        fswFiles.Path = txtReceiptPath.Text
+        fswFiles.Path = doProperPathName(txtReceiptPath.Text)
         MsgBox(strLanguage_LoadReceiptToDB(31), MsgBoxStyle.Information)
     End Sub
 

@@ -142,4 +142,34 @@ Public Class LoadingTests
         Assert.Equal({"1|0.00|2", "7|0.50|0", "1|120.00|2"}, Rows("SELECT DiscountID, printf('%.2f', FullPrice), VATnum FROM TableDiscounts ORDER BY rowid"))
     End Sub
 
+    <Fact>
+    Public Sub NewZFilesAreAnnouncedAndAChangedPathIsRememberedAndRestored()
+        ResetData()
+        Run(Sub() MainWindow().btnLoadReceiptToDB.PerformClick())
+        ' A new Z file in the watched folder is announced and listed.
+        PutExampleZ()
+        WaitForMessage(Lang("frmLoadReceiptToDB", 76))
+        WaitUntil(Function() LoadWindow().cbStoreNum.Items.Contains(1))
+        ' The folder dialog opens on the folder set before it and is closed with OK.
+        Directory.CreateDirectory(Root & "Receipts")
+        File.Copy(Root & "Data/" & ExampleZ, Root & "Receipts/00020031_20120709.txt", True)
+        OnDialog = Function(Window)
+                       If Window.GetType.Name <> "DialogForm" Then Return False
+                       Window.DialogResult = DialogResult.OK
+                       Return True
+                   End Function
+        Run(Sub()
+                LoadWindow().fbdReceiptsPath.SelectedPath = Root & "Receipts"
+                LoadWindow().rdbYesRemPath.Checked = True
+                LoadWindow().btnBrowse.PerformClick()
+            End Sub)
+        Assert.Equal({"031OverRideReceptsPath=True", "032NewPath=%ProgramDir%\Receipts/"}, File.ReadAllLines(Root & "Settings/Settings.ini").Skip(31).Take(2))
+        Assert.Contains(2, Run(Function() LoadWindow().cbStoreNum.Items.Cast(Of Object).ToArray))
+        Run(Sub() LoadWindow().btnRestoreZsPath.PerformClick())
+        WaitForMessage(Lang("frmLoadReceiptToDB", 31))
+        Assert.Equal({"031OverRideReceptsPath=False", "032NewPath="}, File.ReadAllLines(Root & "Settings/Settings.ini").Skip(31).Take(2))
+        Assert.Equal(doProperPathName(strDefZPath), Run(Function() doProperPathName(LoadWindow().txtReceiptPath.Text)))
+        Run(Sub() LoadWindow().btnExit.PerformClick())
+    End Sub
+
 End Class
