@@ -17,7 +17,7 @@ Module modCommon
     Public strSettingsIni As String = strSettingsPath & "Settings.ini"
     Public strLanguageFolders As String = strRoot & "Language\"
     Public strSkinsFolder As String = strRoot & "Skins\"
-    Public strSkin As String = strSkinsFolder & My.Settings.strSkinChoice
+    Public strSkin As String
     Public strDatabaseDir As String = strRoot & "Database\"
     Public strDefDBFile As String = strDatabaseDir & "UltraPoS.mdb"
     Public DataBaseFileRarred As String = strDatabaseDir & "UltraPoS.rar"
