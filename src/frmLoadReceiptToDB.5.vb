@@ -492,7 +492,7 @@ Partial Public Class frmLoadReceiptToDB
                 If fbdReceiptsPath.SelectedPath.ToLower = strDefZPath.ToLower Then
                     strSettings(31) = "031OverRideReceptsPath=" & "False"
                     strSettings(32) = "032NewPath="
-                    strZPath = strDefZPath
+                    strZPath = doProperPathName(strDefZPath)
                 Else
                     strSettings(31) = "031OverRideReceptsPath=" & "True"
                     ' The stored path keeps its unresolved form, while strZPath gets the resolved
@@ -528,7 +528,7 @@ Partial Public Class frmLoadReceiptToDB
             ' strDefZPath.
             If strSettings(31).Substring("031OverRideReceptsPath=".Length) = False Then
                 txtReceiptPath.Text = strDefZPath
-                strZPath = strDefZPath
+                strZPath = doProperPathName(strDefZPath)
             Else
                 txtReceiptPath.Text = strZPath
             End If
@@ -544,7 +544,7 @@ Begin:
                 strSettings(31) = "031OverRideReceptsPath=" & "False"
                 strSettings(32) = "032NewPath="
                 WriteSettings(strSettings, "Form: frmLoadReceiptToDb -> btnBrowse: Label: begin")
-                strZPath = strDefZPath
+                strZPath = doProperPathName(strDefZPath)
 
                 GoTo Begin
             End If

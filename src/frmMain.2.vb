@@ -246,7 +246,7 @@ Partial Public Class frmMain
             If Directory.GetFiles(strDefZPath, strFiles).Length > 0 Then
                 AutoLoadZtoDB()
             Else
-                MsgBox(strLanguage_Main(69) & vbNewLine & strDefZPath & vbNewLine & Chr(34) & strFiles & Chr(34) & strLanguage_Main(21))
+                MsgBox(strLanguage_Main(69) & vbNewLine & strDefZPath & vbNewLine & Chr(34) & strFiles & Chr(34) & strLanguage_Main(74))
                 Exit Sub
             End If
         Else
@@ -325,9 +325,9 @@ Partial Public Class frmMain
                     End If
                 Else
                     If glbAutoLoadToDbInProgress = False Then
-                        MsgBox(strLanguage_Main(69) & DataBaseFile & strLanguage_Main(21))
+                        MsgBox(strLanguage_Main(69) & DataBaseFile & strLanguage_Main(74))
                     Else
-                        lblUnknownCmd.Text = strLanguage_Main(69) & DataBaseFile & strLanguage_Main(21)
+                        lblUnknownCmd.Text = strLanguage_Main(69) & DataBaseFile & strLanguage_Main(74)
                         lblUnknownCmd.BackColor = Color.Black
                         lblUnknownCmd.ForeColor = Color.Red
                         lblUnknownCmd.Visible = True
@@ -387,6 +387,9 @@ Partial Public Class frmMain
                     If DateTime.Compare(guessLastAutoLoadTime(GuessDateTime), LastAutoLoadDateTime) > 0 Then
                         AutoLoadZtoDB()
                         LastAutoLoadDateTime = guessLastAutoLoadTime(GuessDateTime)
+                        ReadFile(strSettingsIni, strSettings, "ReadToEnd", False, 1)
+                        strSettings(52) = "052LastAutoLoad=" & LastAutoLoadDateTime.ToString("ddMMyyyyHHmm", Globalization.CultureInfo.InvariantCulture)
+                        WriteSettings(strSettings, "Form: frmMain -> tmrAutoLoadCheckTime_Tick")
                         tmrAutoLoadCheckTime.Enabled = False
 
                         If NotDisableAutoLoadTimer Then

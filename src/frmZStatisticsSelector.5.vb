@@ -309,10 +309,10 @@ Partial Public Class frmZStatisticsSelector
                 ' parallel.
                 lstCustomisationStrings.RemoveAt(lsbCustomisationItems.SelectedIndex)
                 lstCustomisationIndexes.RemoveAt(lsbCustomisationItems.SelectedIndex)
-                ' A plain list sends no change notice, so the data source is cleared and set again
-                ' to make the list box redraw.
+                ' A plain list sends no change notice, so the data source is cleared and set to a
+                ' fresh copy, which also leaves the list box empty after the last entry goes.
                 lsbCustomisationItems.DataSource = Nothing
-                lsbCustomisationItems.DataSource = lstCustomisationStrings
+                lsbCustomisationItems.DataSource = lstCustomisationStrings.ToList()
             Else
                 MsgBox(strLanguage_ZStatisticsSelector(95), MsgBoxStyle.Exclamation)
             End If

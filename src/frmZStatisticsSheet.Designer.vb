@@ -93,8 +93,8 @@ Partial Class frmZStatisticsSheet
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(584, 361)
-        Me.Controls.Add(Me.ssSheet)
         Me.Controls.Add(Me.dgvDataGrid)
+        Me.Controls.Add(Me.ssSheet)
         Me.Name = "frmZStatisticsSheet"
         Me.Text = "Statistics"
         Me.ssSheet.ResumeLayout(False)

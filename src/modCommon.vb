@@ -468,9 +468,11 @@ Module modCommon
     End Function
 
     ''' <summary>
-    ''' The last scheduled auto-load moment (the main window's hour and minute) at or before Moment.
+    ''' The last scheduled auto-load moment (the main window's hour and minute) at or before Moment;
+    ''' a Moment after now counts as now.
     ''' </summary>
     Public Function guessLastAutoLoadTime(ByVal Moment As Date) As Date
+        If Moment > getCurrentTime() Then Moment = getCurrentTime()
         Dim Scheduled As Date = Moment.Date.AddHours(frmMain.AutoLoadHour).AddMinutes(frmMain.AutoLoadMinute)
         Return If(Scheduled > Moment, Scheduled.AddDays(-1), Scheduled)
     End Function

@@ -102,6 +102,8 @@ Public Class LoadingTests
     Public Sub LoadAllZsLoadsTheReceiptFolderWithTheLoadWindowNeverOpened()
         [Stop]()
         ResetData()
+        Run(Sub() MainWindow().cmdLoadAllZs.PerformClick())
+        WaitForMessage(Chr(34) & "*.ArchiveZ" & Chr(34) & Lang("frmMain", 74))
         PutExampleZ(True)
         Run(Sub() MainWindow().cmdLoadAllZs.PerformClick())
         WaitUntil(Function() MainWindow().lblUnknownCmd.Text.StartsWith(Lang("frmLoadReceiptToDB", 56)))
@@ -119,8 +121,33 @@ Public Class LoadingTests
         Run(Sub() MainWindow().tmrAutoLoadCheckTime.Interval = 4000)
         WaitUntil(Function() MainWindow().lblUnknownCmd.Text.StartsWith(Lang("frmLoadReceiptToDB", 56)))
         AssertExampleRows()
+        ' The time is kept in the settings, and a restart shows it.
+        Assert.Equal("052LastAutoLoad=080720120630", File.ReadAllLines(Root & "Settings/Settings.ini")(52))
+        [Stop]()
         Run(Sub() MainWindow().cmdLastAutoload.PerformClick())
         WaitForMessage(New Date(2012, 7, 8, 6, 30, 0).ToLongDateString & " " & New Date(2012, 7, 8, 6, 30, 0).ToShortTimeString)
+    End Sub
+
+    <Fact>
+    Public Sub TheScheduledAutoLoadWaitsForTodaysHour()
+        [Stop]()
+        ResetData()
+        PutExampleZ()
+        ' Today's day marker, the hour half an hour from now, and the last scheduled hour's load
+        ' remembered.
+        File.WriteAllText(Root & "Z/ArchiveZ." & Today.ToString("dd-MM-yyyy") & ".ArchiveZ", "")
+        Dim Hour As Date = Now.AddMinutes(30)
+        Dim Remembered As Date = Today.AddHours(Hour.Hour).AddMinutes(Hour.Minute)
+        If Remembered > Now Then Remembered = Remembered.AddDays(-1)
+        Dim Lines() As String = File.ReadAllLines(Root & "Settings/Settings.ini")
+        Lines(49) = "049AutoLoadOnXhour=" & Hour.ToString("HHmm")
+        Lines(52) = "052LastAutoLoad=" & Remembered.ToString("ddMMyyyyHHmm")
+        File.WriteAllLines(Root & "Settings/Settings.ini", Lines)
+        Run(Sub() MainWindow().tmrAutoLoadCheckTime.Interval = 1000)
+        WaitUntil(Function() MainWindow().tmrAutoloadTomorrowNow.Enabled)
+        Assert.Equal(Remembered, Run(Function() MainWindow().LastAutoLoadDateTime))
+        Assert.False(Run(Function() MainWindow().tmrAutoLoadAll_Z.Enabled))
+        Assert.True(File.Exists(Root & "Z/" & ExampleZ))
     End Sub
 
     <Fact>
@@ -169,6 +196,12 @@ Public Class LoadingTests
         WaitForMessage(Lang("frmLoadReceiptToDB", 31))
         Assert.Equal({"031OverRideReceptsPath=False", "032NewPath="}, File.ReadAllLines(Root & "Settings/Settings.ini").Skip(31).Take(2))
         Assert.Equal(doProperPathName(strDefZPath), Run(Function() doProperPathName(LoadWindow().txtReceiptPath.Text)))
+        ' A folder picked without remembering it leaves the lists on the default folder.
+        Run(Sub()
+                LoadWindow().rdbNoRemPath.Checked = True
+                LoadWindow().btnBrowse.PerformClick()
+            End Sub)
+        Assert.Contains(1, Run(Function() LoadWindow().cbStoreNum.Items.Cast(Of Object).ToArray))
         Run(Sub() LoadWindow().btnExit.PerformClick())
     End Sub
 

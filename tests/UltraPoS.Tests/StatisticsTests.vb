@@ -87,6 +87,8 @@ Public Class StatisticsTests
         Next
         AssertTakings(Rows)
         Assert.False(Run(Function() MainWindow().pbStatZToday.Visible))
+        ' The sheet's grid ends above its status line, so its last row can be reached.
+        Assert.True(Run(Function() Application.OpenForms.OfType(Of frmZStatisticsSheet).Last.dgvDataGrid.Bottom <= Application.OpenForms.OfType(Of frmZStatisticsSheet).Last.ssSheet.Top))
     End Sub
 
     <Fact>
@@ -158,6 +160,13 @@ Public Class StatisticsTests
     Public Sub AStoreARangeAndATimePeriodChangeTheRows()
         Assert.Empty(ProductIDs(Sub(Selector) SingleValue(Selector, 0, 2)))
         Assert.Equal({"12", "15", "20", "31", "40", "42"}, ProductIDs(Sub(Selector) SingleValue(Selector, 0, 1)))
+        ' The only filter removed again leaves the list empty and every store in the report.
+        Assert.Equal({"12", "15", "20", "31", "40", "42"}, ProductIDs(Sub(Selector)
+                                                                          SingleValue(Selector, 0, 2)
+                                                                          Selector.lsbCustomisationItems.SelectedIndex = 0
+                                                                          Selector.btnDelCustomisationItem.PerformClick()
+                                                                          Assert.Equal(0, Selector.lsbCustomisationItems.Items.Count)
+                                                                      End Sub))
         ' Value ranges are open to registered editions; the test's own code gives one.
         Run(Sub() EditionNum = 3)
         OnDialog = Function(Window)
