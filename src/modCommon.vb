@@ -621,7 +621,7 @@ Module modCommon
         frmMain.Enabled = False
         Try
             Licenses.Clear()
-            LicenseClass.LoadLicenseToClass(DlFile.DownloadString(MainFolderOnline & "Licenses.txt").Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
+            LicenseClass.LoadLicenseToClass(OnlineLines("Licenses.txt"))
             Return Licenses.Exists(Function(l) l.AccName = UserName AndAlso l.Pass = SerialNumber AndAlso l.Blacklisted <> "True")
         Catch ex As Exception
             Return False
@@ -646,7 +646,7 @@ Module modCommon
     ''' </summary>
     Public Sub CheckForBlacklistedKeyAndTakeAction(ByRef IsBlacklisted As Boolean)
         Try
-            IsBlacklisted = SerialNumber <> "" AndAlso DlFile.DownloadString(MainFolderOnline & "Blacklist.txt").Split({vbCrLf, vbLf}, StringSplitOptions.None).Contains(SerialNumber)
+            IsBlacklisted = SerialNumber <> "" AndAlso OnlineLines("Blacklist.txt").Contains(SerialNumber)
         Catch ex As Exception
             IsBlacklisted = False
         End Try
@@ -687,6 +687,13 @@ Module modCommon
     Public MainFolderOnline As String = "http://www.devlab.example/ultra-pos/"
     Public strOnlineMainInfo As String()
     Public DlFile As New Net.WebClient
+
+    ''' <summary>
+    ''' The non-empty lines of a text file in the program's web folder.
+    ''' </summary>
+    Public Function OnlineLines(ByVal Name As String) As String()
+        Return DlFile.DownloadString(MainFolderOnline & Name).Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
 
     ''' <summary>
     ''' Sends a mail through the SMTP Host ("name" or "name:port"); True when it went. With
@@ -731,7 +738,7 @@ Module modCommon
     ''' </summary>
     Public Sub doUpdateDependingOnProgramEdition(ByVal frm As Form)
         Try
-            Dim Info As New List(Of String)(DlFile.DownloadString(MainFolderOnline & "MainInfo.txt").Split({vbCrLf, vbLf}, StringSplitOptions.None))
+            Dim Info As New List(Of String)(OnlineLines("MainInfo.txt"))
             Dim Latest As New Version(FindInLst(Info, "LatestVersion=", "0.0", True))
             If Latest > My.Application.Info.Version Then
                 My.Settings.UpdateFile = MainFolderOnline & FindInLst(Info, "UpdateFile" & EditionNum & "=", "", True)

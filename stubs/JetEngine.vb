@@ -2,7 +2,6 @@
 ' database. There is no COM here: CreateObject("JRO.JetEngine") reaches this class through its
 ' ProgId. It compacts the SQLite file that the database stand-in (OleDb.vb) uses, for real.
 Imports System.Runtime.InteropServices
-Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
 <ProgId("JRO.JetEngine")>
@@ -13,17 +12,13 @@ Public Class JetEngine
     ''' connection strings, as JRO takes them.
     ''' </summary>
     Public Sub CompactDatabase(ByVal SourceConnection As String, ByVal DestConnection As String)
-        Using Source As New SqliteConnection("Data Source=" & FileOf(SourceConnection) & ";Version=3;FailIfMissing=True")
+        Using Source As New OleDb.OleDbConnection(SourceConnection)
             Source.Open()
-            Using Command As New SqliteCommand("VACUUM INTO @Dest", Source)
-                Command.Parameters.AddWithValue("@Dest", FileOf(DestConnection))
+            Using Command As New SqliteCommand("VACUUM INTO @Dest", Source.Inner)
+                Command.Parameters.AddWithValue("@Dest", OleDb.OleDbConnection.DataSourceOf(DestConnection))
                 Command.ExecuteNonQuery()
             End Using
         End Using
     End Sub
-
-    Private Shared Function FileOf(ByVal ConnectionString As String) As String
-        Return Regex.Match(ConnectionString, "Data Source\s*=\s*([^;]*)", RegexOptions.IgnoreCase).Groups(1).Value.Trim.Replace("\", "/")
-    End Function
 
 End Class

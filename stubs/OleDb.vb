@@ -30,10 +30,16 @@ Namespace Global.System.Data.OleDb
             End Get
             Set(ByVal value As String)
                 strConnectionString = value
-                Dim Source As Match = Regex.Match(value, "Data Source\s*=\s*([^;]*)", RegexOptions.IgnoreCase)
-                Inner.ConnectionString = "Data Source=" & Source.Groups(1).Value.Trim.Replace("\", "/") & ";Version=3;FailIfMissing=True"
+                Inner.ConnectionString = "Data Source=" & DataSourceOf(value) & ";Version=3;FailIfMissing=True"
             End Set
         End Property
+
+        ''' <summary>
+        ''' The database file that a Jet / ACE connection string names, with "/" separators.
+        ''' </summary>
+        Friend Shared Function DataSourceOf(ByVal ConnectionString As String) As String
+            Return Regex.Match(ConnectionString, "Data Source\s*=\s*([^;]*)", RegexOptions.IgnoreCase).Groups(1).Value.Trim.Replace("\", "/")
+        End Function
 
         Public Sub Open()
             Inner.Open()
