@@ -100,7 +100,7 @@ Partial Public Class frmLoadReceiptToDB
 
                                             dtds = DateTime.ParseExact(strds, "dd.MM.yyyy", CultureInfo.InvariantCulture)
 
-                                            If dtds < dtFromDate.Value OrElse dtds > dtToDate.Value Then
+                                            If dtds < dtFromDate.Value.Date OrElse dtds > dtToDate.Value Then
                                                 ' Entries are blanked instead of removed so that
                                                 ' indices stay aligned with seq below. An empty
                                                 ' string means "do not load".
@@ -176,10 +176,14 @@ noyes:              '-----------------------------------------------------------
                                     If stillloop = True Then
 
                                         ' strSettings(16) is expected to start with
-                                        ' "016DataBaseType="; the rest is the database type. For
-                                        ' SQL the sub exits at once without starting the worker.
+                                        ' "016DataBaseType="; the rest is the database type. SQL
+                                        ' is not supported: as when it is picked in the combo
+                                        ' box, the user is told and Access is set, saved and used.
                                         If strSettings(16).Substring("016DataBaseType=".Length).ToUpper = "SQL" Then
-                                            GoTo leaveRightNowjk
+                                            MsgBox(strLanguage_LoadReceiptToDB(48), MsgBoxStyle.Information)
+                                            cbDBtype.Text = cbDBtype.Items(1).ToString
+                                            strSettings(16) = "016DataBaseType=Access"
+                                            WriteSettings(strSettings, "Form: frmLoadReceiptToDB -> btnLoadReceiptToDB: SQL")
                                         End If
 
                                         ' A type that is neither SQL nor access starts nothing and

@@ -740,6 +740,7 @@ Partial Public Class frmLoadReceiptToDB
                 e.Result = strLanguage_LoadReceiptToDB(59)
             End If
         Catch ex As Exception
+            objConnection.Close()
             e.Result = ex.Message.ToString
             CreateCrushFile(ex, True, "", MsgBoxStyle.Exclamation)
         End Try

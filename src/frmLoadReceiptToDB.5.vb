@@ -37,7 +37,6 @@ Partial Public Class frmLoadReceiptToDB
         gbTimePeriod.Enabled = True
         chkTimePeriod.Enabled = True
 
-        frmMain.CommandAutoLoad = False
         frmMain.pbAutoLoad.Visible = False
 
         ' Cancelled and Error are checked before Result, because reading Result throws when the
@@ -88,12 +87,14 @@ Partial Public Class frmLoadReceiptToDB
             End If
         End If
 
-        ' The main form's load buttons are re-enabled whatever the outcome, and an auto-load is
-        ' over, so a load window opened by hand announces file changes again.
+        ' The main form's load buttons are re-enabled whatever the outcome, and an auto-load,
+        ' by command or not, is over, so a load window opened by hand announces file changes
+        ' again. The command flag was read for the success message above.
         frmMain.btnLoadReceiptToDB.Text = frmMain.strLanguage_Main(65)
         frmMain.btnLoadReceiptToDB.Enabled = True
         frmMain.cmdLoadAllZs.Enabled = True
         glbAutoLoadToDbInProgress = False
+        frmMain.CommandAutoLoad = False
     End Sub
 
 	Private Sub btnClearDatabase_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClearDatabase.Click
@@ -524,9 +525,10 @@ Partial Public Class frmLoadReceiptToDB
             cbZlvl.Text = cbZlvl.Items(0).ToString
 
             ' The setting's text is converted to Boolean implicitly, so it must read True or
-            ' False. Without a remembered override, the text box and strZPath fall back to
-            ' strDefZPath.
-            If strSettings(31).Substring("031OverRideReceptsPath=".Length) = False Then
+            ' False. When remembering without an override (the default folder was picked), the
+            ' text box and strZPath fall back to strDefZPath. Otherwise they keep strZPath, which
+            ' txtReceiptPath_TextChanged set to the picked folder; unremembered, it is not stored.
+            If rdbYesRemPath.Checked AndAlso strSettings(31).Substring("031OverRideReceptsPath=".Length) = False Then
                 txtReceiptPath.Text = strDefZPath
                 strZPath = doProperPathName(strDefZPath)
             Else

@@ -153,7 +153,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub txtCommands_Click(sender As System.Object, e As System.EventArgs) Handles txtCommands.Click
-        txtCommands.Text = ""
+        If txtCommands.Text = CommandsDefaultText Then txtCommands.Text = ""
     End Sub
 
     Private Sub txtCommands_GotFocus(sender As System.Object, e As System.EventArgs) Handles txtCommands.GotFocus
@@ -338,6 +338,7 @@ Partial Public Class frmMain
                     Counts = 0
                     btnLoadReceiptToDB.Text = strLanguage_Main(65)
                     btnLoadReceiptToDB.Enabled = True
+                    cmdLoadAllZs.Enabled = True
                     pbAutoLoad.Visible = False
                 End If
             Else

@@ -155,11 +155,12 @@ Partial Public Class frmZStatisticsSelector
 
                 ' An explicit store number ignores slot 0 entirely: its single value, its range
                 ' and ExceptFor. It is written as an equality on purchases, deletions, returns and
-                ' discounts, and never on products or customers.
-                RetSelectionStr = RetSelectionStr + glbRetStoreNum + " = " & StoreNum & " AND "
-                DiscSelectionStr = DiscSelectionStr + glbDiscStoreNum + " = " & StoreNum & " AND "
-                DelSelectionStr = DelSelectionStr + glbDelStoreNum + " = " & StoreNum & " AND "
-                PurchSelectionStr = PurchSelectionStr + glbPurchStoreNum + " = " & StoreNum & " AND "
+                ' discounts, each only when that table's column name is set, and never on
+                ' products or customers.
+                If glbRetStoreNum <> String.Empty Then RetSelectionStr = RetSelectionStr + glbRetStoreNum + " = " & StoreNum & " AND "
+                If glbDiscStoreNum <> String.Empty Then DiscSelectionStr = DiscSelectionStr + glbDiscStoreNum + " = " & StoreNum & " AND "
+                If glbDelStoreNum <> String.Empty Then DelSelectionStr = DelSelectionStr + glbDelStoreNum + " = " & StoreNum & " AND "
+                If glbPurchStoreNum <> String.Empty Then PurchSelectionStr = PurchSelectionStr + glbPurchStoreNum + " = " & StoreNum & " AND "
 
             End If
 
@@ -1097,9 +1098,10 @@ Partial Public Class frmZStatisticsSelector
             ' except-range that starts with "( ". When none was added, the discount rows are
             ' limited to the IDs in CurrentValidDiscountID, using the condition
             ' RangeArrayToLINQstring builds joined with OR. The leading " AND " is written here
-            ' because the trailing one was already cut off above.
+            ' because the trailing one was already cut off above, or " WHERE " when no other
+            ' clause was added and it was cut off too.
             If DiscSelectionStr.Contains(glbDiscDiscountID + " ") = False Then
-                DiscSelectionStr = DiscSelectionStr + " AND " + RangeArrayToLINQstring(glbDiscDiscountID, CurrentValidDiscountID, "OR")
+                DiscSelectionStr = DiscSelectionStr + If(DiscSelectionStr.Contains(" WHERE "), " AND ", " WHERE ") + RangeArrayToLINQstring(glbDiscDiscountID, CurrentValidDiscountID, "OR")
             End If
             QuerySelect = DiscSelectionStr
             DiscDataSet.Clear()

@@ -189,10 +189,10 @@ Partial Public Class frmZStatisticsSelector
                         'calc vat for currvatnum
                         Dim VATPercent = CurVAT_Percents(VATPercentIndexesPerStorePerPOSPerZNum(iCurrentStore)(CurrPOSIndexNum)(CurrZnum)(CurrVATNum))
                         Dim VATProductCostWithVAT = VAT_PricesPerStorePerPOSPerZNumPerVAT(iCurrentStore)(CurrPOSIndexNum)(CurrZnum, CurrVATNum)
-                        ' The tax column is the summed gross times the percent over 100, and the
-                        ' net column is what remains. For example, 120.00 at 20 gives a tax of
-                        ' 24.00 and a net of 96.00.
-                        Dim VATNet = VATProductCostWithVAT * VATPercent / 100
+                        ' The prices include VAT, so the tax column is the summed gross times the
+                        ' percent over 100 plus the percent, and the net column is what remains.
+                        ' For example, 120.00 at 20 gives a tax of 20.00 and a net of 100.00.
+                        Dim VATNet = VATProductCostWithVAT * VATPercent / (100 + VATPercent)
                         Dim VATCurrentProductVAT = VATProductCostWithVAT - VATNet
                         ' "{0:n2}" formats with two decimals and group separators in the current
                         ' culture. The currency symbol is appended with no space, so 1234.5
@@ -232,7 +232,7 @@ Partial Public Class frmZStatisticsSelector
             'calc vat for currvatnum
             Dim VATPercent = CurVAT_Percents(VATPercentIndexes(iCurrentVATNum))
             Dim VATProductCostWithVAT = VAT_PricesPerVAT(iCurrentVATNum)
-            Dim VATNet = VATProductCostWithVAT * VATPercent / 100
+            Dim VATNet = VATProductCostWithVAT * VATPercent / (100 + VATPercent)
             Dim VATCurrentProductVAT = VATProductCostWithVAT - VATNet
             Dim NetPriceStringBox As String = String.Format("{0:n2}{1}", VATCurrentProductVAT, CurrencySymbols(0)(CurrentCurrencyNum))
             Dim VATvatStringBox As String = String.Format("{0:n2}{1}", VATNet, CurrencySymbols(0)(CurrentCurrencyNum))

@@ -70,10 +70,10 @@ Partial Public Class frmZStatisticsSelector
                         strLstString = cbCustomisationItem.SelectedItem.ToString & ": " & strLanguage_ZStatisticsSelector(89) & StartValue & strLanguage_ZStatisticsSelector(88) & EndValue
                     End If
                 Else
-                    ' Reaching here closes the form and leaves lstCustomisationStrings unchanged,
-                    ' although the per-index values were already stored above.
+                    ' The range is refused: lstCustomisationStrings stays unchanged and the range
+                    ' stored above is dropped again, so the report does not meet it.
                     MsgBox(strLanguage_ZStatisticsSelector(100), MsgBoxStyle.Critical)
-                    Close()
+                    lstCustomisationValueRange(cbCustomisationItem.SelectedIndex) = ""
                     Return
                 End If
             Else
@@ -212,8 +212,7 @@ Partial Public Class frmZStatisticsSelector
 
         If isInitializing Then Exit Sub
 
-        fbdReceiptsPath.ShowDialog()
-        If fbdReceiptsPath.SelectedPath IsNot Nothing Then
+        If fbdReceiptsPath.ShowDialog() = DialogResult.OK Then
             txtReceiptPath.Text = fbdReceiptsPath.SelectedPath
 
             ReadFile(strSettingsIni, strSettings, "ReadToEnd", False, 1)

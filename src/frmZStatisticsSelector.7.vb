@@ -70,7 +70,7 @@ Partial Public Class frmZStatisticsSelector
 
     ''' <summary>
     ''' Gross, tax and net per VAT number over all selected rows, and their total. The tax is the
-    ''' gross times the percent over 100, as in the Z report.
+    ''' VAT included in the gross, as in the Z report.
     ''' </summary>
     Private Sub AddVATSummary()
         Dim NetSum, TaxSum, GrossSum As Double
@@ -89,7 +89,7 @@ Partial Public Class frmZStatisticsSelector
                 Exit Sub
             End If
             VAT_PricesPerVAT(v) = PurchProducts.Where(Function(Products) Products(glbPurchVAT) = VATNum).Sum(Function(Products) CDbl(Products(glbPurchFullPrice)))
-            Dim Tax As Double = VAT_PricesPerVAT(v) * CurVAT_Percents(VATIndex) / 100
+            Dim Tax As Double = VAT_PricesPerVAT(v) * CurVAT_Percents(VATIndex) / (100 + CurVAT_Percents(VATIndex))
             NetSum += VAT_PricesPerVAT(v) - Tax
             TaxSum += Tax
             GrossSum += VAT_PricesPerVAT(v)

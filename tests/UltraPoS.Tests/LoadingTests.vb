@@ -66,7 +66,18 @@ Public Class LoadingTests
     Public Sub AZFileLoadedByHandGivesTheParsedRowsAndIsMoved()
         ResetData()
         PutExampleZ()
+        ' SQL, which the settings window offers, chosen while the load window is open, is refused
+        ' with a message when loading, and Access is used.
+        Run(Sub()
+                MainWindow().btnLoadReceiptToDB.PerformClick()
+                MainWindow().cmdSettings.PerformClick()
+                Ultra_PoS.My.MyProject.Forms.frmSettings.cbDBtype.SelectedItem = "SQL"
+                Ultra_PoS.My.MyProject.Forms.frmSettings.cmdApply.PerformClick()
+                Ultra_PoS.My.MyProject.Forms.frmSettings.cmdExit.PerformClick()
+            End Sub)
         LoadByHand()
+        WaitForMessage(Lang("frmLoadReceiptToDB", 48))
+        Assert.Equal("016DataBaseType=Access", File.ReadAllLines(Root & "Settings/Settings.ini")(16))
         AssertExampleRows()
         Assert.True(File.Exists(Root & "Already Loaded Zs/" & ExampleZ))
         Assert.True(File.Exists(Root & "Backup/" & ExampleZ))
@@ -180,9 +191,10 @@ Public Class LoadingTests
         ' The folder dialog opens on the folder set before it and is closed with OK.
         Directory.CreateDirectory(Root & "Receipts")
         File.Copy(Root & "Data/" & ExampleZ, Root & "Receipts/00020031_20120709.txt", True)
+        Dim Answer As DialogResult = DialogResult.OK
         OnDialog = Function(Window)
                        If Window.GetType.Name <> "DialogForm" Then Return False
-                       Window.DialogResult = DialogResult.OK
+                       If Answer = DialogResult.OK Then Window.DialogResult = Answer Else Window.CancelButton.PerformClick()
                        Return True
                    End Function
         Run(Sub()
@@ -192,16 +204,30 @@ Public Class LoadingTests
             End Sub)
         Assert.Equal({"031OverRideReceptsPath=True", "032NewPath=%ProgramDir%\Receipts/"}, File.ReadAllLines(Root & "Settings/Settings.ini").Skip(31).Take(2))
         Assert.Contains(2, Run(Function() LoadWindow().cbStoreNum.Items.Cast(Of Object).ToArray))
+        ' Their folder dialog cancelled, the load window and a statistics selector keep that folder.
+        Answer = DialogResult.Cancel
+        Run(Sub() MainWindow().btnProductsStat.PerformClick())
+        Run(Sub()
+                Dim Selector As frmZStatisticsSelector = Application.OpenForms.OfType(Of frmZStatisticsSelector).Last
+                Selector.rdbReceiptfiles.Checked = True
+                Selector.btnBrowse.PerformClick()
+                LoadWindow().btnBrowse.PerformClick()
+                Assert.Equal(doProperPathName(Root & "Receipts"), doProperPathName(Selector.txtReceiptPath.Text))
+                Assert.Equal(doProperPathName(Root & "Receipts"), doProperPathName(LoadWindow().txtReceiptPath.Text))
+                Selector.Close()
+            End Sub)
+        Answer = DialogResult.OK
         Run(Sub() LoadWindow().btnRestoreZsPath.PerformClick())
         WaitForMessage(Lang("frmLoadReceiptToDB", 31))
         Assert.Equal({"031OverRideReceptsPath=False", "032NewPath="}, File.ReadAllLines(Root & "Settings/Settings.ini").Skip(31).Take(2))
         Assert.Equal(doProperPathName(strDefZPath), Run(Function() doProperPathName(LoadWindow().txtReceiptPath.Text)))
-        ' A folder picked without remembering it leaves the lists on the default folder.
+        ' A folder picked without remembering it is listed but not stored.
         Run(Sub()
                 LoadWindow().rdbNoRemPath.Checked = True
                 LoadWindow().btnBrowse.PerformClick()
             End Sub)
-        Assert.Contains(1, Run(Function() LoadWindow().cbStoreNum.Items.Cast(Of Object).ToArray))
+        Assert.Contains(2, Run(Function() LoadWindow().cbStoreNum.Items.Cast(Of Object).ToArray))
+        Assert.Equal({"031OverRideReceptsPath=False", "032NewPath="}, File.ReadAllLines(Root & "Settings/Settings.ini").Skip(31).Take(2))
         Run(Sub() LoadWindow().btnExit.PerformClick())
     End Sub
 

@@ -50,12 +50,13 @@ Public Class StatisticsTests
         Selector.dtReceiptToDate.Value = Day.AddMinutes(1439)
     End Sub
 
+    ' The prices include VAT: 14.30 at 20% holds 2.38 of it, 25.00 at 10% holds 2.27.
     Private Shared ReadOnly VATRows As String() = {"0%|" & Money(0) & "|" & Money(0) & "|" & Money(0),
-                                                   "20%|" & Money(11.44) & "|" & Money(2.86) & "|" & Money(14.3),
-                                                   "10%|" & Money(22.5) & "|" & Money(2.5) & "|" & Money(25)}
+                                                   "20%|" & Money(11.92) & "|" & Money(2.38) & "|" & Money(14.3),
+                                                   "10%|" & Money(22.73) & "|" & Money(2.27) & "|" & Money(25)}
 
     Private Shared Sub AssertTakings(ByVal Rows As String())
-        Assert.Contains("Total:|" & Money(33.94) & "|" & Money(5.36) & "|" & Money(39.3), Rows)
+        Assert.Contains("Total:|" & Money(34.64) & "|" & Money(4.66) & "|" & Money(39.3), Rows)
         Assert.Contains("Cash:|" & Money(24.8), Rows)
         Assert.Contains("EC card:|" & Money(0), Rows)
         Assert.Contains("Gift coupon:|" & Money(7.5), Rows)
@@ -110,6 +111,15 @@ Public Class StatisticsTests
             Assert.Contains(Row, Rows)
         Next
         AssertTakings(Rows)
+        ' Without a VAT column for the discounts their query gets no other clause.
+        Dim Ini As String = Root & "Settings/TableDiscounts.ini"
+        Dim Lines() As String = File.ReadAllLines(Ini)
+        File.WriteAllLines(Ini, Lines.Where(Function(Line) Not Line.StartsWith("VAT=")))
+        Try
+            Assert.Contains("Discounts:|" & Money(3.5), Report(Function(Main) Main.btnGeneralStatistics))
+        Finally
+            File.WriteAllLines(Ini, Lines)
+        End Try
     End Sub
 
     <Fact>
@@ -169,19 +179,32 @@ Public Class StatisticsTests
                                                                       End Sub))
         ' Value ranges are open to registered editions; the test's own code gives one.
         Run(Sub() EditionNum = 3)
+        Dim Typed As String = "12-20"
         OnDialog = Function(Window)
                        Dim Box As dlgTypeBox = TryCast(Window, dlgTypeBox)
                        If Box Is Nothing Then Return False
-                       Box.txtInput.Text = "12-20"
+                       Box.txtInput.Text = Typed
                        Box.OK_Button.PerformClick()
                        Return True
                    End Function
+        Dim ProductRange As Action(Of frmZStatisticsSelector) = Sub(Selector)
+                                                                    Selector.cbCustomisationItem.SelectedIndex = 4
+                                                                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Selector.txtValueRange, {EventArgs.Empty})
+                                                                    Selector.btnAddCustomisationItem.PerformClick()
+                                                                End Sub
         Try
-            Assert.Equal({"12", "15", "20"}, ProductIDs(Sub(Selector)
-                                                            Selector.cbCustomisationItem.SelectedIndex = 4
-                                                            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Selector.txtValueRange, {EventArgs.Empty})
-                                                            Selector.btnAddCustomisationItem.PerformClick()
-                                                        End Sub))
+            Assert.Equal({"12", "15", "20"}, ProductIDs(ProductRange))
+            ' A range that cannot be read is refused; the selector stays open without the filter.
+            Typed = "20-12"
+            Run(Sub() MainWindow().btnProductsStat.PerformClick())
+            Run(Sub()
+                    Dim Selector As frmZStatisticsSelector = Application.OpenForms.OfType(Of frmZStatisticsSelector).Last
+                    ProductRange(Selector)
+                    Assert.True(Selector.Visible)
+                    Assert.Equal(0, Selector.lsbCustomisationItems.Items.Count)
+                    Selector.Close()
+                End Sub)
+            WaitForMessage(Lang("frmZStatisticsSelector", 100))
         Finally
             Run(Sub() EditionNum = 0)
         End Try
