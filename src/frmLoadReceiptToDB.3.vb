@@ -177,13 +177,13 @@ noyes:              '-----------------------------------------------------------
 
                                         ' strSettings(16) is expected to start with
                                         ' "016DataBaseType="; the rest is the database type. SQL
-                                        ' is not supported: as when it is picked in the combo
-                                        ' box, the user is told and Access is set, saved and used.
+                                        ' is not supported: the user is told, and the combo
+                                        ' box's handler sets, saves and so uses Access. It is
+                                        ' called directly, as Mono raises the event later.
                                         If strSettings(16).Substring("016DataBaseType=".Length).ToUpper = "SQL" Then
                                             MsgBox(strLanguage_LoadReceiptToDB(48), MsgBoxStyle.Information)
                                             cbDBtype.Text = cbDBtype.Items(1).ToString
-                                            strSettings(16) = "016DataBaseType=Access"
-                                            WriteSettings(strSettings, "Form: frmLoadReceiptToDB -> btnLoadReceiptToDB: SQL")
+                                            cbDBtype_SelectedIndexChanged(cbDBtype, EventArgs.Empty)
                                         End If
 
                                         ' A type that is neither SQL nor access starts nothing and
