@@ -53,7 +53,7 @@ Partial Public Class frmLoadReceiptToDB
         End If
     End Sub
 
-    Private Sub FormClosing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing 'If form closes as the user has clicked the X
+    Private Sub frmLoadReceiptToDB_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing 'If form closes as the user has clicked the X
         Dim Answer As MsgBoxResult
         ' While the load button shows the running caption, closing is refused and the user is
         ' asked whether to stop the load instead.

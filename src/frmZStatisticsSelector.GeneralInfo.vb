@@ -1,4 +1,3 @@
-Imports Ultra_PoS.OSVersionInfo
 Imports OleDb = System.Data.OleDb
 Imports SQL = System.Data.SqlClient
 

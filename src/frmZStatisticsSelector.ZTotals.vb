@@ -1,6 +1,4 @@
-Imports AxWMPLib
 Imports Microsoft.VisualBasic.DateAndTime
-Imports WMPLib
 Imports System.Data.OleDb
 Imports System.Math
 Imports System.Security.Cryptography
