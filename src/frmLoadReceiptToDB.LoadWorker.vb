@@ -119,29 +119,29 @@ Partial Public Class frmLoadReceiptToDB
 
             dsSelData.Clear()
             ' No space is added before FROM, so each field list must end with a space.
-            SelectAllQuery = "SELECT " & DbPurchFieldsToSelect & "FROM " & DataBaseTables(0)
+            SelectAllQuery = "SELECT " & DbPurchFieldsToSelect & "FROM " & DataBaseTables(DataBaseTablesNum.TablePurchased)
             daSelectAllQuery = New OleDbDataAdapter(SelectAllQuery, objConnection)
-            daSelectAllQuery.Fill(dsSelData, DataBaseTables(0))
+            daSelectAllQuery.Fill(dsSelData, DataBaseTables(DataBaseTablesNum.TablePurchased))
             ' The command builder derives the INSERT used by Update later from this SELECT. The
             ' field list therefore also decides which columns new rows can fill.
             cbSelectAllQuery = New OleDbCommandBuilder(daSelectAllQuery)
 
             dsDelData.Clear()
-            DeleteQuery = "SELECT " & DbDelFieldsToSelect & "FROM " & DataBaseTables(1)
+            DeleteQuery = "SELECT " & DbDelFieldsToSelect & "FROM " & DataBaseTables(DataBaseTablesNum.TableDeleted)
             daDel = New OleDbDataAdapter(DeleteQuery, objConnection)
-            daDel.Fill(dsDelData, DataBaseTables(1))
+            daDel.Fill(dsDelData, DataBaseTables(DataBaseTablesNum.TableDeleted))
             cbDel = New OleDbCommandBuilder(daDel)
 
             dsReturnData.Clear()
-            SelectQueryRet = "SELECT " & DbRetFieldsToSelect & "FROM " & DataBaseTables(2)
+            SelectQueryRet = "SELECT " & DbRetFieldsToSelect & "FROM " & DataBaseTables(DataBaseTablesNum.TableReturned)
             daReturn = New OleDbDataAdapter(SelectQueryRet, objConnection)
-            daReturn.Fill(dsReturnData, DataBaseTables(2))
+            daReturn.Fill(dsReturnData, DataBaseTables(DataBaseTablesNum.TableReturned))
             cbReturn = New OleDbCommandBuilder(daReturn)
 
             dsDiscountData.Clear()
-            DiscountIDQuery = "SELECT " & DbDiscFieldsToSelect & "FROM " & DataBaseTables(5)
+            DiscountIDQuery = "SELECT " & DbDiscFieldsToSelect & "FROM " & DataBaseTables(DataBaseTablesNum.TableDiscounts)
             daDiscount = New OleDbDataAdapter(DiscountIDQuery, objConnection)
-            daDiscount.Fill(dsDiscountData, DataBaseTables(5))
+            daDiscount.Fill(dsDiscountData, DataBaseTables(DataBaseTablesNum.TableDiscounts))
             cbDiscount = New OleDbCommandBuilder(daDiscount)
 
             ' Fill and Update open a closed connection themselves and close it again, so it can
@@ -528,7 +528,7 @@ Partial Public Class frmLoadReceiptToDB
                                                     MsgBox(".-= Product =-. " & "y=" & CStr(y) & vbCrLf & vbCrLf & "StoreNum=" & CStr(ZReport_StoreNum) & vbCrLf & "CashRegisterID=" & CStr(ZReport_CashRegisterID) & vbCrLf & "Zlvl=" & CStr(ZReport_ZLevel) & vbCrLf & "ZDateTime: " & ZReport_ZDate & "ZNum=" & CStr(ZReport_ZNum) & vbCrLf & "ProductID =" & ProductIDList(IDCount) & vbCrLf & "Product Title=" & ProductTitleList(IDCount) & vbCrLf & "Quantity: " & ProductKolicinaList(IDCount) & vbCrLf & "FullPrice=" & FullPriceList(IDCount) & vbCrLf & "VAT=" & ProductVATList(IDCount) & vbCrLf & "PaymentMethodID=" & CStr(PaymentMethod) & vbCrLf & "CustomerAcc =" & CStr(CustomerAcc) & vbCrLf & "Server =" & Waiter & vbCrLf & "MagneticKey =" & MagneticKey & vbCrLf & "OrderDateTime=" & OrderDateTime & vbCrLf & "OrderSN=" & OrderSN & vbCrLf & "FreeProductID: " & ProductDanasnjaFinansijskaKartica(IDCount) + vbCrLf & "Table: " & Table & vbCrLf & "DiscountID: " & ArrayBox(ItemFreeProductID) + vbCrLf & "isCustomerCard=" & isCustomerCard)
                                                 End If
                                                 Row_Count_Purch += 1
-                                                NewPurchaseRow = dsSelData.Tables(DataBaseTables(0)).NewRow
+                                                NewPurchaseRow = dsSelData.Tables(DataBaseTables(DataBaseTablesNum.TablePurchased)).NewRow
 
                                                 If glbPurchStoreNum <> "" Then NewPurchaseRow(glbPurchStoreNum) = CInt(ZReport_StoreNum)
                                                 If glbPurchCashRegisterNum <> "" Then NewPurchaseRow(glbPurchCashRegisterNum) = CInt(ZReport_CashRegisterID)
@@ -554,7 +554,7 @@ Partial Public Class frmLoadReceiptToDB
                                                 If glbPurchDiscountID <> "" Then NewPurchaseRow(glbPurchDiscountID) = ItemFreeProductID(IDCount)
                                                 If glbPurchCustomerCard <> "" Then NewPurchaseRow(glbPurchCustomerCard) = isCustomerCard
 
-                                                dsSelData.Tables(DataBaseTables(0)).Rows.Add(NewPurchaseRow)
+                                                dsSelData.Tables(DataBaseTables(DataBaseTablesNum.TablePurchased)).Rows.Add(NewPurchaseRow)
                                             Next
                                         End If
 
@@ -569,7 +569,7 @@ Partial Public Class frmLoadReceiptToDB
                                                 End If
                                                 RowCountDel += 1
 
-                                                NewDeletedRow = dsDelData.Tables(DataBaseTables(1)).NewRow
+                                                NewDeletedRow = dsDelData.Tables(DataBaseTables(DataBaseTablesNum.TableDeleted)).NewRow
 
                                                 If glbDelStoreNum <> "" Then NewDeletedRow(glbDelStoreNum) = ZReport_StoreNum
                                                 If glbDelCashRegisterNum <> "" Then NewDeletedRow(glbDelCashRegisterNum) = CInt(ZReport_CashRegisterID)
@@ -587,7 +587,7 @@ Partial Public Class frmLoadReceiptToDB
                                                 If glbDelOrderSN <> "" Then NewDeletedRow(glbDelOrderSN) = CStr(OrderSN)
                                                 If glbDelTable <> "" Then NewDeletedRow(glbDelTable) = Table
 
-                                                dsDelData.Tables(DataBaseTables(1)).Rows.Add(NewDeletedRow)
+                                                dsDelData.Tables(DataBaseTables(DataBaseTablesNum.TableDeleted)).Rows.Add(NewDeletedRow)
                                             Next
                                         End If
 
@@ -599,7 +599,7 @@ Partial Public Class frmLoadReceiptToDB
                                                 End If
 
                                                 RowCountRet += 1
-                                                NewReturnedRow = dsReturnData.Tables(DataBaseTables(2)).NewRow
+                                                NewReturnedRow = dsReturnData.Tables(DataBaseTables(DataBaseTablesNum.TableReturned)).NewRow
 
                                                 If glbRetStoreNum <> "" Then NewReturnedRow(glbRetStoreNum) = ZReport_StoreNum
                                                 If glbRetCashRegisterNum <> "" Then NewReturnedRow(glbRetCashRegisterNum) = ZReport_CashRegisterID
@@ -618,7 +618,7 @@ Partial Public Class frmLoadReceiptToDB
                                                 If glbRetTable <> "" Then NewReturnedRow(glbRetTable) = Table
                                                 If glbRetDiscarded <> "" Then NewReturnedRow(glbRetDiscarded) = CInt(L_ReturnedProductGotovinskaKartica(IDReturnedCount))
 
-                                                dsReturnData.Tables(DataBaseTables(2)).Rows.Add(NewReturnedRow)
+                                                dsReturnData.Tables(DataBaseTables(DataBaseTablesNum.TableReturned)).Rows.Add(NewReturnedRow)
                                             Next
                                         End If
 
@@ -631,7 +631,7 @@ Partial Public Class frmLoadReceiptToDB
                                                     MsgBox(".-= Discount =-. y=" & CStr(y) & vbCrLf & "StoreNum:" & CStr(ZReport_StoreNum) & vbCrLf & "CashRegisterID:" & CStr(ZReport_CashRegisterID) & vbCrLf & "Zlvl=" & CStr(ZReport_ZLevel) & vbCrLf & "ZDate: " & ZReport_ZDate & vbCrLf & "Payment Method: " & CStr(PaymentMethod) & vbCrLf & "FullPrice=" & CStr(AllItemFullPrice(LastDiscountIDcount)))
                                                 End If
                                                 RowCountDisc += 1
-                                                NewDiscountRow = dsDiscountData.Tables(DataBaseTables(5)).NewRow
+                                                NewDiscountRow = dsDiscountData.Tables(DataBaseTables(DataBaseTablesNum.TableDiscounts)).NewRow
 
                                                 If glbDiscDiscountID <> "" Then NewDiscountRow(glbDiscDiscountID) = CStr(DiscountID(LastDiscountIDcount))
                                                 If glbDiscZNum <> "" Then NewDiscountRow(glbDiscZNum) = CInt(ZReport_ZNum)
@@ -648,7 +648,7 @@ Partial Public Class frmLoadReceiptToDB
                                                 If glbDiscOrderSN <> "" Then NewDiscountRow(glbDiscOrderSN) = CStr(OrderSN)
                                                 If glbDiscTable <> "" Then NewDiscountRow(glbDiscTable) = CInt(Table)
 
-                                                dsDiscountData.Tables(DataBaseTables(5)).Rows.Add(NewDiscountRow)
+                                                dsDiscountData.Tables(DataBaseTables(DataBaseTablesNum.TableDiscounts)).Rows.Add(NewDiscountRow)
                                             Next
 
                                         End If
@@ -729,10 +729,10 @@ Partial Public Class frmLoadReceiptToDB
                         ' Update sends only rows still marked as added, so rows from earlier files
                         ' are not inserted again. A failure while handling a later file leaves the
                         ' earlier files' rows in the database.
-                        If Row_Count_Purch > 0 Then daSelectAllQuery.Update(dsSelData, DataBaseTables(0))
-                        If RowCountDel > 0 Then daDel.Update(dsDelData, DataBaseTables(1))
-                        If RowCountRet > 0 Then daReturn.Update(dsReturnData, DataBaseTables(2))
-                        If RowCountDisc > 0 Then daDiscount.Update(dsDiscountData, DataBaseTables(5))
+                        If Row_Count_Purch > 0 Then daSelectAllQuery.Update(dsSelData, DataBaseTables(DataBaseTablesNum.TablePurchased))
+                        If RowCountDel > 0 Then daDel.Update(dsDelData, DataBaseTables(DataBaseTablesNum.TableDeleted))
+                        If RowCountRet > 0 Then daReturn.Update(dsReturnData, DataBaseTables(DataBaseTablesNum.TableReturned))
+                        If RowCountDisc > 0 Then daDiscount.Update(dsDiscountData, DataBaseTables(DataBaseTablesNum.TableDiscounts))
                     End If
                 Next
             Else

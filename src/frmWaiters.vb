@@ -39,20 +39,20 @@ Public Class frmWaiters
             WaiDataSet.Clear()
             ' "FROM" is appended directly, so DbWaiFieldsToSelect must end with a space. The same
             ' holds for DbPurchFieldsToSelect.
-            WaiSelectionStr = "SELECT " & DbWaiFieldsToSelect & "FROM " & DataBaseTables(6)
+            WaiSelectionStr = "SELECT " & DbWaiFieldsToSelect & "FROM " & DataBaseTables(DataBaseTablesNum.TableWaiters)
             WaiDataAdapter = New OleDb.OleDbDataAdapter(WaiSelectionStr, OleDbConnection)
-            WaiDataAdapter.Fill(WaiDataSet, DataBaseTables(6))
+            WaiDataAdapter.Fill(WaiDataSet, DataBaseTables(DataBaseTablesNum.TableWaiters))
             ' The command builder generates insert, update and delete commands from this SELECT.
             ' Update and delete need a key column among the selected fields.
             WaiCommandBuilding = New OleDb.OleDbCommandBuilder(WaiDataAdapter)
-            WaiRowCount = WaiDataSet.Tables(DataBaseTables(6)).Rows.Count
+            WaiRowCount = WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows.Count
             'Purchases
             PurchDataSet.Clear()
-            PurchSelectionStr = "SELECT " & DbPurchFieldsToSelect & "FROM " & DataBaseTables(0)
+            PurchSelectionStr = "SELECT " & DbPurchFieldsToSelect & "FROM " & DataBaseTables(DataBaseTablesNum.TablePurchased)
             PurchDataAdapter = New OleDb.OleDbDataAdapter(PurchSelectionStr, OleDbConnection)
-            PurchDataAdapter.Fill(PurchDataSet, DataBaseTables(0))
+            PurchDataAdapter.Fill(PurchDataSet, DataBaseTables(DataBaseTablesNum.TablePurchased))
             PurchCommandBuilding = New OleDb.OleDbCommandBuilder(PurchDataAdapter)
-            PurchRowCount = PurchDataSet.Tables(DataBaseTables(0)).Rows.Count
+            PurchRowCount = PurchDataSet.Tables(DataBaseTables(DataBaseTablesNum.TablePurchased)).Rows.Count
             ' The connection is closed here, and the adapters open and close it again themselves
             ' when Update runs.
             OleDbConnection.Close()
@@ -94,9 +94,9 @@ Public Class frmWaiters
         ' A shift counts only if it lies wholly inside the range: it starts at or after From and
         ' ends at or before To. A shift that crosses either bound is left out, while purchases
         ' below are filtered by order time alone.
-        WaiterItems = From item In WaiDataSet.Tables(DataBaseTables(6)) _
+        WaiterItems = From item In WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)) _
           Where CDate(item(glbWaiStartTime)) >= dtpStatFromDate.Value AndAlso CDate(item(glbWaiEndtime)) <= dtpStatToDate.Value AndAlso CInt(item(glbWaiWaiterID)) = Convert.ToInt32(nudStatWaiterID.Value) Select item
-        PurchProducts = From itemPurch In PurchDataSet.Tables(DataBaseTables(0)) _
+        PurchProducts = From itemPurch In PurchDataSet.Tables(DataBaseTables(DataBaseTablesNum.TablePurchased)) _
          Where CDate(itemPurch(glbPurchOrderDateTime)) >= dtpStatFromDate.Value AndAlso CDate(itemPurch(glbPurchOrderDateTime)) <= dtpStatToDate.Value AndAlso CInt(itemPurch(glbPurchWaiter)) = Convert.ToInt32(nudStatWaiterID.Value) Select itemPurch
 
         For Each Items In WaiterItems
@@ -146,12 +146,12 @@ Public Class frmWaiters
     End Sub
 
     Private Sub NavigateRecords(ByVal Index As Integer)
-        nudWaiterID.Text = WaiDataSet.Tables(DataBaseTables(6)).Rows(Index).Item(glbWaiWaiterID).ToString
-        nudBreakTime.Value = CInt(WaiDataSet.Tables(DataBaseTables(6)).Rows(Index).Item(glbWaiBreakTime))
-        nudBreakTime.Text = WaiDataSet.Tables(DataBaseTables(6)).Rows(Index).Item(glbWaiBreakTime).ToString
-        dtpBeginTime.Value = CDate(WaiDataSet.Tables(DataBaseTables(6)).Rows(Index).Item(glbWaiStartTime))
-        dtpEndTime.Value = CDate(WaiDataSet.Tables(DataBaseTables(6)).Rows(Index).Item(glbWaiEndtime))
-        Dim dataTime As Date = CDate(WaiDataSet.Tables(DataBaseTables(6)).Rows(Index).Item(glbWaiModifiedOn))
+        nudWaiterID.Text = WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiWaiterID).ToString
+        nudBreakTime.Value = CInt(WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiBreakTime))
+        nudBreakTime.Text = WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiBreakTime).ToString
+        dtpBeginTime.Value = CDate(WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiStartTime))
+        dtpEndTime.Value = CDate(WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiEndtime))
+        Dim dataTime As Date = CDate(WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiModifiedOn))
         txtModifiedOn.Text = dataTime.ToLongDateString + " " + dataTime.ToShortTimeString
         'disable editing if it's a big difference
         If dataTime.AddDays(5) < Today Then
@@ -322,17 +322,17 @@ Public Class frmWaiters
 
         ClearTexts()
         EnableEditing()
-        Dim NewDataRow As DataRow = WaiDataSet.Tables(DataBaseTables(6)).NewRow
+        Dim NewDataRow As DataRow = WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).NewRow
         ' The blank row joins the table at once, so LastAccessedItem can point at it. Save fills
         ' it in, and Cancel deletes it.
-        WaiDataSet.Tables(DataBaseTables(6)).Rows.Add(NewDataRow)
-        LastAccessedItem = WaiDataSet.Tables(DataBaseTables(6)).Rows.Count - 1
+        WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows.Add(NewDataRow)
+        LastAccessedItem = WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows.Count - 1
     End Sub
 
     Private isInitializing As Boolean
 
     Private Sub mniSaveItem_Click(sender As Object, e As EventArgs) Handles mniSaveItem.Click
-        If WaiDataSet.Tables(DataBaseTables(6)).Rows.Count > 0 Then
+        If WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows.Count > 0 Then
             ' Both numeric boxes must hold text, and the start must differ from the end. Equal
             ' times are rejected.
             If nudWaiterID.Text <> "" AndAlso nudBreakTime.Text <> "" AndAlso dtpBeginTime.Value <> dtpEndTime.Value Then
@@ -343,16 +343,16 @@ Public Class frmWaiters
                           strLanguage_Waiters(12) & nudBreakTime.Value & strLanguage_Waiters(13) & vbNewLine & vbNewLine &
                           strLanguage_Waiters(14), MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then
                     WaiCommandBuilding = New OleDb.OleDbCommandBuilder(WaiDataAdapter)
-                    WaiDataSet.Tables(DataBaseTables(6)).Rows(LastAccessedItem).Item(glbWaiWaiterID) = nudWaiterID.Value
-                    WaiDataSet.Tables(DataBaseTables(6)).Rows(LastAccessedItem).Item(glbWaiStartTime) = dtpBeginTime.Value
-                    WaiDataSet.Tables(DataBaseTables(6)).Rows(LastAccessedItem).Item(glbWaiEndtime) = dtpEndTime.Value
+                    WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(LastAccessedItem).Item(glbWaiWaiterID) = nudWaiterID.Value
+                    WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(LastAccessedItem).Item(glbWaiStartTime) = dtpBeginTime.Value
+                    WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(LastAccessedItem).Item(glbWaiEndtime) = dtpEndTime.Value
 
-                    WaiDataSet.Tables(DataBaseTables(6)).Rows(LastAccessedItem).Item(glbWaiBreakTime) = nudBreakTime.Value
+                    WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(LastAccessedItem).Item(glbWaiBreakTime) = nudBreakTime.Value
                     ' Every save restamps ModifiedOn with local time, which restarts the five-day
                     ' lock.
-                    WaiDataSet.Tables(DataBaseTables(6)).Rows(LastAccessedItem).Item(glbWaiModifiedOn) = My.Computer.Clock.LocalTime
+                    WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(LastAccessedItem).Item(glbWaiModifiedOn) = My.Computer.Clock.LocalTime
 
-                    WaiDataAdapter.Update(WaiDataSet, DataBaseTables(6))
+                    WaiDataAdapter.Update(WaiDataSet, DataBaseTables(DataBaseTablesNum.TableWaiters))
 
 
                     mniCancel.Visible = False
@@ -429,9 +429,9 @@ Public Class frmWaiters
 
         ' Deleting a row that was only added removes it from the table, so the count below already
         ' leaves it out.
-        WaiDataSet.Tables(DataBaseTables(6)).Rows(LastAccessedItem).Delete()
-        WaiRowCount = WaiDataSet.Tables(DataBaseTables(6)).Rows.Count
-        WaiDataAdapter.Update(WaiDataSet, DataBaseTables(6))
+        WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(LastAccessedItem).Delete()
+        WaiRowCount = WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows.Count
+        WaiDataAdapter.Update(WaiDataSet, DataBaseTables(DataBaseTablesNum.TableWaiters))
 
         ClearTexts()
 
@@ -511,7 +511,7 @@ Public Class frmWaiters
     End Sub
 
     Private Sub mniDeleteItem_Click(sender As Object, e As EventArgs) Handles mniDeleteItem.Click
-        If WaiDataSet.Tables(DataBaseTables(6)).Rows.Count > 0 Then
+        If WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows.Count > 0 Then
             If MsgBox(strLanguage_Waiters(8) & vbNewLine & strLanguage_Waiters(9) & nudWaiterID.Value & vbNewLine &
                       strLanguage_Waiters(10) & dtpBeginTime.Value.ToString & vbNewLine &
                       strLanguage_Waiters(11) & dtpEndTime.Value.ToString & vbNewLine &
@@ -521,9 +521,9 @@ Public Class frmWaiters
                 ' A stored row marked deleted stays in Rows until Update accepts the change, so
                 ' this count still includes it. The reload below sets WaiRowCount from the
                 ' database again.
-                WaiDataSet.Tables(DataBaseTables(6)).Rows(LastAccessedItem).Delete()
-                WaiRowCount = WaiDataSet.Tables(DataBaseTables(6)).Rows.Count
-                WaiDataAdapter.Update(WaiDataSet, DataBaseTables(6))
+                WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(LastAccessedItem).Delete()
+                WaiRowCount = WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows.Count
+                WaiDataAdapter.Update(WaiDataSet, DataBaseTables(DataBaseTablesNum.TableWaiters))
 
                 ' The previous record is shown after a delete; deleting the first record falls
                 ' back to index 0.

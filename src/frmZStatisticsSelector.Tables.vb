@@ -43,20 +43,20 @@ Partial Public Class frmZStatisticsSelector
             ' the keyword. Each selection string starts out ending in " WHERE ", and every filter
             ' below appends "condition AND ". The trimming step after the filters is what turns
             ' this into a valid statement.
-            PurchSelectionStr = "SELECT " + DbPurchFieldsToSelect + "FROM " + DataBaseTables(0) + " WHERE "
+            PurchSelectionStr = "SELECT " + DbPurchFieldsToSelect + "FROM " + DataBaseTables(DataBaseTablesNum.TablePurchased) + " WHERE "
             ' Each dataset is cleared before its new query is built. Fill adds rows to the table
             ' it finds, so without the clear, rows from the previous filter would stay beside the
             ' new ones.
             DelDataSet.Clear()
-            DelSelectionStr = "SELECT " + DbDelFieldsToSelect + "FROM " + DataBaseTables(1) + " WHERE "
+            DelSelectionStr = "SELECT " + DbDelFieldsToSelect + "FROM " + DataBaseTables(DataBaseTablesNum.TableDeleted) + " WHERE "
             RetDataSet.Clear()
-            RetSelectionStr = "SELECT " + DbRetFieldsToSelect + "FROM " + DataBaseTables(2) + " WHERE "
+            RetSelectionStr = "SELECT " + DbRetFieldsToSelect + "FROM " + DataBaseTables(DataBaseTablesNum.TableReturned) + " WHERE "
             ProdsDataSet.Clear()
-            ProdsSelectionStr = "SELECT " + DbProdsFieldsToSelect + "FROM " + DataBaseTables(3) + " WHERE "
+            ProdsSelectionStr = "SELECT " + DbProdsFieldsToSelect + "FROM " + DataBaseTables(DataBaseTablesNum.TableProducts) + " WHERE "
             CustDataSet.Clear()
-            CustSelectionStr = "SELECT " + DbCustFieldsToSelect + "FROM " + DataBaseTables(4) + " WHERE "
+            CustSelectionStr = "SELECT " + DbCustFieldsToSelect + "FROM " + DataBaseTables(DataBaseTablesNum.TableCustomers) + " WHERE "
             DiscDataSet.Clear()
-            DiscSelectionStr = "SELECT " + DbDiscFieldsToSelect + "FROM " + DataBaseTables(5) + " WHERE "
+            DiscSelectionStr = "SELECT " + DbDiscFieldsToSelect + "FROM " + DataBaseTables(DataBaseTablesNum.TableDiscounts) + " WHERE "
 
             ' The store filter is the only one that can come from the caller instead of the
             ' customisation lists. Every filter after this If runs for both branches.
@@ -1039,59 +1039,59 @@ Partial Public Class frmZStatisticsSelector
             ' All six adapters share the one connection opened above. Fill leaves an already-open
             ' connection open, so it stays open until the Close after the discount load.
             PurchDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
-            PurchDataAdapter.Fill(PurchDataSet, DataBaseTables(0))
+            PurchDataAdapter.Fill(PurchDataSet, DataBaseTables(DataBaseTablesNum.TablePurchased))
             ' The command builder derives its insert, update and delete commands from this SELECT.
             ' Updates can only be generated when the selected field list includes the table's key.
             PurchCommandBuilding = New OleDb.OleDbCommandBuilder(PurchDataAdapter)
             ' The row count is a snapshot taken right after Fill. The row query on the next
             ' statement is deferred and reads the table again each time it is enumerated.
-            PurchRowCount = PurchDataSet.Tables(DataBaseTables(0)).Rows.Count
+            PurchRowCount = PurchDataSet.Tables(DataBaseTables(DataBaseTablesNum.TablePurchased)).Rows.Count
 
             'Select all rows to manipulate data
-            PurchProducts = From row In PurchDataSet.Tables(DataBaseTables(0))
+            PurchProducts = From row In PurchDataSet.Tables(DataBaseTables(DataBaseTablesNum.TablePurchased))
 
 
             QuerySelect = DelSelectionStr
             DelDataSet.Clear()
             DelDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
-            DelDataAdapter.Fill(DelDataSet, DataBaseTables(1))
+            DelDataAdapter.Fill(DelDataSet, DataBaseTables(DataBaseTablesNum.TableDeleted))
             DelCommandBuilding = New OleDb.OleDbCommandBuilder(DelDataAdapter)
-            DelRowCount = DelDataSet.Tables(DataBaseTables(1)).Rows.Count
+            DelRowCount = DelDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableDeleted)).Rows.Count
 
             'Select all rows to manipulate data
-            DelProducts = From row In DelDataSet.Tables(DataBaseTables(1))
+            DelProducts = From row In DelDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableDeleted))
 
             QuerySelect = RetSelectionStr
             RetDataSet.Clear()
             RetDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
-            RetDataAdapter.Fill(RetDataSet, DataBaseTables(2))
+            RetDataAdapter.Fill(RetDataSet, DataBaseTables(DataBaseTablesNum.TableReturned))
             RetCommandBuilding = New OleDb.OleDbCommandBuilder(RetDataAdapter)
-            RetRowCount = RetDataSet.Tables(DataBaseTables(2)).Rows.Count
+            RetRowCount = RetDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableReturned)).Rows.Count
 
             'Select all rows to manipulate data
-            RetProducts = From row In RetDataSet.Tables(DataBaseTables(2))
+            RetProducts = From row In RetDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableReturned))
 
 
             QuerySelect = ProdsSelectionStr
             ProdsDataSet.Clear()
             ProdsDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
-            ProdsDataAdapter.Fill(ProdsDataSet, DataBaseTables(3))
+            ProdsDataAdapter.Fill(ProdsDataSet, DataBaseTables(DataBaseTablesNum.TableProducts))
             ProdsCommandBuilding = New OleDb.OleDbCommandBuilder(ProdsDataAdapter)
-            ProdsRowCount = ProdsDataSet.Tables(DataBaseTables(3)).Rows.Count
+            ProdsRowCount = ProdsDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableProducts)).Rows.Count
 
             'Select all rows to manipulate data
-            ProductItems = From row In ProdsDataSet.Tables(DataBaseTables(3))
+            ProductItems = From row In ProdsDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableProducts))
 
 
             QuerySelect = CustSelectionStr
             CustDataSet.Clear()
             CustDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
-            CustDataAdapter.Fill(CustDataSet, DataBaseTables(4))
+            CustDataAdapter.Fill(CustDataSet, DataBaseTables(DataBaseTablesNum.TableCustomers))
             CustCommandBuilding = New OleDb.OleDbCommandBuilder(CustDataAdapter)
-            CustRowCount = CustDataSet.Tables(DataBaseTables(4)).Rows.Count
+            CustRowCount = CustDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableCustomers)).Rows.Count
 
             'Select all rows to manipulate data
-            CustomerItems = From row In CustDataSet.Tables(DataBaseTables(4))
+            CustomerItems = From row In CustDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableCustomers))
 
             ' This test finds out whether any discount ID clause was added above. Every such
             ' clause puts a space right after the column name, including the parenthesised
@@ -1106,12 +1106,12 @@ Partial Public Class frmZStatisticsSelector
             QuerySelect = DiscSelectionStr
             DiscDataSet.Clear()
             DiscDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
-            DiscDataAdapter.Fill(DiscDataSet, DataBaseTables(5))
+            DiscDataAdapter.Fill(DiscDataSet, DataBaseTables(DataBaseTablesNum.TableDiscounts))
             DiscCommandBuilding = New OleDb.OleDbCommandBuilder(DiscDataAdapter)
-            DiscRowCount = DiscDataSet.Tables(DataBaseTables(5)).Rows.Count
+            DiscRowCount = DiscDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableDiscounts)).Rows.Count
 
             'Select all rows to manipulate data
-            DiscProducts = From row In DiscDataSet.Tables(DataBaseTables(5))
+            DiscProducts = From row In DiscDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableDiscounts))
 
             ' The datasets stay usable after this Close, because they hold their own copy of the
             ' rows.
