@@ -16,13 +16,12 @@ Partial Public Class frmLoadReceiptToDB
     Private Sub bgwLoadZtoDB_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwLoadZtoDB.DoWork
         Dim strProvider As String
         Dim strConnection As String
-        Dim strConnString As String
         Dim cbDel As System.Data.OleDb.OleDbCommandBuilder
         Dim daDel As System.Data.OleDb.OleDbDataAdapter
-        Dim DeleteQuery As String
+        Dim SelectQueryDel As String
         Dim cbDiscount As System.Data.OleDb.OleDbCommandBuilder
         Dim daDiscount As System.Data.OleDb.OleDbDataAdapter
-        Dim DiscountIDQuery As String
+        Dim SelectQueryDisc As String
         Dim cbReturn As System.Data.OleDb.OleDbCommandBuilder
         Dim daReturn As System.Data.OleDb.OleDbDataAdapter
         Dim SelectQueryRet As String
@@ -45,8 +44,8 @@ Partial Public Class frmLoadReceiptToDB
         Dim IDReturnedCount As Int32
         Dim IDDeletedCount As Int32
         Dim LastDiscountIDcount As Int32
-        Dim PurchTimeDiscountFix As Boolean = False
-        Dim isDatabaseNA As Boolean = False
+        Dim ShowNextLineIndex As Boolean = False
+        Dim SkipNextOrderEnd As Boolean = False
         Dim DeletedProductFound As Boolean = False ' Predstavlja indikator, da li smo naleteli na obrisan proizvod ('K').
         Dim ReturnedProductFound As Boolean = False
 
@@ -63,23 +62,23 @@ Partial Public Class frmLoadReceiptToDB
         Dim ProductKolicinaList As New List(Of String)
         Dim FullPriceList As New List(Of String)
         Dim ProductVATList As New List(Of String)
-        Dim ProductDanasnjaFinansijskaKartica As New List(Of String)
-        Dim ItemFreeProductID As New List(Of Integer)
+        Dim FreeProductIDList As New List(Of String)
+        Dim ItemDiscountID As New List(Of Integer)
 
         Dim D_DeletedProductIDList As New List(Of String)
         Dim D_DeletedProductTitle As New List(Of String)
         Dim D_DeletedProductKolicinaList As New List(Of String)
-        Dim D_DeletedProductGotovinskaKartica As New List(Of String)
+        Dim D_DeletedFullPriceList As New List(Of String)
 
         Dim L_ReturnedProductIDList As New List(Of String)
         Dim L_ReturnedProductTitle As New List(Of String)
         Dim L_ReturnedProductKolicinaList As New List(Of String)
         Dim L_ReturnedFullPriceList As New List(Of String)
-        Dim L_ReturnedProductGotovinskaKartica As New List(Of String)
+        Dim L_ReturnedDiscardedList As New List(Of String)
 
-        Dim Discount As New List(Of String)
+        Dim DiscountVATList As New List(Of String)
 
-        Dim AllItemFullPrice As New List(Of Double)
+        Dim DiscountFullPriceList As New List(Of Double)
 
         Dim DiscountID As New List(Of String)
 
@@ -113,8 +112,7 @@ Partial Public Class frmLoadReceiptToDB
             If DataBasePass <> "" Then
                 strConnection = strConnection & ";Jet OLEDB:Database Password=" & DataBasePass
             End If
-            strConnString = strProvider & strConnection
-            objConnection.ConnectionString = strConnString
+            objConnection.ConnectionString = strProvider & strConnection
             objConnection.Open()
 
             dsSelData.Clear()
@@ -127,8 +125,8 @@ Partial Public Class frmLoadReceiptToDB
             cbSelectAllQuery = New OleDbCommandBuilder(daSelectAllQuery)
 
             dsDelData.Clear()
-            DeleteQuery = "SELECT " & DbDelFieldsToSelect & "FROM " & DataBaseTables(DataBaseTablesNum.TableDeleted)
-            daDel = New OleDbDataAdapter(DeleteQuery, objConnection)
+            SelectQueryDel = "SELECT " & DbDelFieldsToSelect & "FROM " & DataBaseTables(DataBaseTablesNum.TableDeleted)
+            daDel = New OleDbDataAdapter(SelectQueryDel, objConnection)
             daDel.Fill(dsDelData, DataBaseTables(DataBaseTablesNum.TableDeleted))
             cbDel = New OleDbCommandBuilder(daDel)
 
@@ -139,8 +137,8 @@ Partial Public Class frmLoadReceiptToDB
             cbReturn = New OleDbCommandBuilder(daReturn)
 
             dsDiscountData.Clear()
-            DiscountIDQuery = "SELECT " & DbDiscFieldsToSelect & "FROM " & DataBaseTables(DataBaseTablesNum.TableDiscounts)
-            daDiscount = New OleDbDataAdapter(DiscountIDQuery, objConnection)
+            SelectQueryDisc = "SELECT " & DbDiscFieldsToSelect & "FROM " & DataBaseTables(DataBaseTablesNum.TableDiscounts)
+            daDiscount = New OleDbDataAdapter(SelectQueryDisc, objConnection)
             daDiscount.Fill(dsDiscountData, DataBaseTables(DataBaseTablesNum.TableDiscounts))
             cbDiscount = New OleDbCommandBuilder(daDiscount)
 
@@ -229,8 +227,8 @@ Partial Public Class frmLoadReceiptToDB
                             For y = 0 To numProductLines - 1
                                 ' This flag is set only by the verbose B branch and shows the
                                 ' index of the line after the B line.
-                                If PurchTimeDiscountFix = True Then
-                                    PurchTimeDiscountFix = False
+                                If ShowNextLineIndex = True Then
+                                    ShowNextLineIndex = False
                                     MsgBox("Now y=" & CStr(y))
                                 End If
                                 ' An A line holds one sold item. Product ID is in columns 3-6,
@@ -247,14 +245,14 @@ Partial Public Class frmLoadReceiptToDB
                                     ProductKolicinaList.Add(Mid(A_ProductsList(y), 25, 8))
                                     ' This stays 0 unless a discount later stamps its number on
                                     ' the item.
-                                    ItemFreeProductID.Add(0)
+                                    ItemDiscountID.Add(0)
                                     ' A free item is stored with price and VAT "0" and keeps its
                                     ' column-35 flag. A charged item stores "0" for that flag
                                     ' instead.
                                     If Mid(A_ProductsList(y), 34, 1) = G_FreeProduct(POSKindNum) Then
                                         FullPriceList.Add("0")
                                         ProductVATList.Add("0")
-                                        ProductDanasnjaFinansijskaKartica.Add(Mid(A_ProductsList(y), 35, 1))
+                                        FreeProductIDList.Add(Mid(A_ProductsList(y), 35, 1))
                                     Else
                                         ' The file uses "." as the decimal point. Swapping it for
                                         ' the thread culture's separator lets CDec parse it under
@@ -262,7 +260,7 @@ Partial Public Class frmLoadReceiptToDB
                                         ' and then 12.5.
                                         FullPriceList.Add(CDec(Mid(A_ProductsList(y), 36, 8).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)))
                                         ProductVATList.Add(Mid(A_ProductsList(y), 53, 2))
-                                        ProductDanasnjaFinansijskaKartica.Add("0")
+                                        FreeProductIDList.Add("0")
                                     End If
 
                                 ElseIf Mid(A_ProductsList(y), 1, L_ReturnedProduct(POSKindNum).Length) = L_ReturnedProduct(POSKindNum) Then
@@ -277,9 +275,9 @@ Partial Public Class frmLoadReceiptToDB
                                     ' A non-numeric flag in column 35 is stored as "0".
                                     If Mid(A_ProductsList(y), 35, 1) <> "" Then
                                         If IsNumeric(Mid(A_ProductsList(y), 35, 1)) = True Then
-                                            L_ReturnedProductGotovinskaKartica.Add(Mid(A_ProductsList(y), 35, 1))
+                                            L_ReturnedDiscardedList.Add(Mid(A_ProductsList(y), 35, 1))
                                         Else
-                                            L_ReturnedProductGotovinskaKartica.Add("0")
+                                            L_ReturnedDiscardedList.Add("0")
                                         End If
                                     End If
 
@@ -296,7 +294,7 @@ Partial Public Class frmLoadReceiptToDB
                                     D_DeletedProductKolicinaList.Add(Mid(A_ProductsList(y), 25, 8))
                                     ' This list holds the deleted item's price from columns 36-43,
                                     ' which is later written to the full-price column.
-                                    D_DeletedProductGotovinskaKartica.Add(CDec(Mid(A_ProductsList(y), 36, 8).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)))
+                                    D_DeletedFullPriceList.Add(CDec(Mid(A_ProductsList(y), 36, 8).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)))
 
                                 ElseIf Mid(A_ProductsList(y), 1, X_Discount(POSKindNum).Length) = X_Discount(POSKindNum) Then
                                     If frmMain.BETA = True AndAlso frmMain.Verbose Then
@@ -306,7 +304,7 @@ Partial Public Class frmLoadReceiptToDB
                                     Dim iSFDiscount As Integer
                                     Dim dDiscountAmount As Double
                                     Dim findVAT As Integer
-                                    Dim newFullPrice As Decimal
+                                    Dim ReceiptFullPrice As Decimal
 
                                     ' The discount number is in columns 3-6 and the amount in
                                     ' columns 33-43. The sign of the amount is dropped, so a
@@ -337,26 +335,26 @@ Partial Public Class frmLoadReceiptToDB
                                             k += 1
                                         Loop
 
-                                        newFullPrice = 0
-                                        AllItemFullPrice.Add(dDiscountAmount)
+                                        ReceiptFullPrice = 0
+                                        DiscountFullPriceList.Add(dDiscountAmount)
                                         DiscountID.Add(CStr(iSFDiscount))
 
-                                        Discount.Add(findVAT)
+                                        DiscountVATList.Add(findVAT)
 
                                         Dim z As Integer
                                         For z = 0 To FullPriceList.Count - 1
-                                            newFullPrice += CDec(FullPriceList(z).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                                            ReceiptFullPrice += CDec(FullPriceList(z).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                                         Next
 
                                         ' This is Double divided by Decimal, which gives a Double.
-                                        ' With no items read yet, newFullPrice is 0 and the share
+                                        ' With no items read yet, ReceiptFullPrice is 0 and the share
                                         ' becomes infinity rather than an exception, and the loop
                                         ' below then has nothing to scale.
-                                        Dim iPercent As Double = dDiscountAmount / newFullPrice
+                                        Dim iPercent As Double = dDiscountAmount / ReceiptFullPrice
                                         Dim r As Integer
                                         For r = 0 To ProductVATList.Count - 1
 
-                                            ItemFreeProductID(r) = iSFDiscount
+                                            ItemDiscountID(r) = iSFDiscount
 
                                             ' The "F2" format uses the current culture's decimal
                                             ' separator and no group separator, so the text reads
@@ -374,23 +372,23 @@ Partial Public Class frmLoadReceiptToDB
                                         ' item on the receipt, and only when that item's VAT code
                                         ' is 1 or 2. Otherwise nothing is recorded for it.
                                         If ProductVATList.Count > 0 AndAlso (CInt(ProductVATList(ProductVATList.Count - 1)) = 1 OrElse CInt(ProductVATList(ProductVATList.Count - 1)) = 2) Then
-                                            ItemFreeProductID(ItemFreeProductID.Count - 1) = iSFDiscount
+                                            ItemDiscountID(ItemDiscountID.Count - 1) = iSFDiscount
                                             ' The string price is converted to a number, reduced
                                             ' by the discount, and stored back as text. Example:
                                             ' 12.50 with a discount of 2.00 leaves 10.5.
                                             FullPriceList(FullPriceList.Count - 1) = FullPriceList(FullPriceList.Count - 1).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator) - dDiscountAmount
 
-                                            AllItemFullPrice.Add(dDiscountAmount)
+                                            DiscountFullPriceList.Add(dDiscountAmount)
                                             DiscountID.Add(CStr(iSFDiscount))
-                                            Discount.Add(ProductVATList(ProductVATList.Count - 1))
+                                            DiscountVATList.Add(ProductVATList(ProductVATList.Count - 1))
 
                                         End If
                                     Else
                                         ' Other discount numbers leave item prices unchanged and
                                         ' are recorded with VAT "0".
-                                        AllItemFullPrice.Add(dDiscountAmount)
+                                        DiscountFullPriceList.Add(dDiscountAmount)
                                         DiscountID.Add(CStr(iSFDiscount))
-                                        Discount.Add("0")
+                                        DiscountVATList.Add("0")
                                     End If
 
                                     ' *********************************
@@ -405,7 +403,7 @@ Partial Public Class frmLoadReceiptToDB
                                     If frmMain.BETA = True AndAlso frmMain.Verbose Then
                                         If (DeletedProductFound = False) AndAlso (ReturnedProductFound = False) Then
                                             MsgBox("B! - Escaping Loop" & vbCrLf & "y=" & CStr(y) & ", y+1 should be:" & CStr(y + 1) & vbCrLf & "y=" & CStr(y))
-                                            PurchTimeDiscountFix = True
+                                            ShowNextLineIndex = True
                                         Else
                                             MsgBox("K overrided B" & vbCrLf & "y= " & CStr(y))
                                         End If
@@ -417,16 +415,16 @@ Partial Public Class frmLoadReceiptToDB
                                     ' ********************************
                                     ' * - brisati nizove                                             *
                                     ' ****************************************************************
-                                    ProductDanasnjaFinansijskaKartica.Clear()
+                                    FreeProductIDList.Clear()
                                     ProductIDList.Clear()
                                     ProductKolicinaList.Clear()
                                     FullPriceList.Clear()
                                     ProductVATList.Clear()
                                     ProductTitleList.Clear()
-                                    ItemFreeProductID.Clear()
+                                    ItemDiscountID.Clear()
                                     DiscountID.Clear()
-                                    AllItemFullPrice.Clear()
-                                    Discount.Clear()
+                                    DiscountFullPriceList.Clear()
+                                    DiscountVATList.Clear()
 
                                     ' When a K or L line has been seen, the header values
                                     ' (payment, account, waiter, key, table) are kept. The pending
@@ -443,7 +441,7 @@ Partial Public Class frmLoadReceiptToDB
                                         OrderDateTime = ""
                                         OrderSN = ""
                                         Table = 0
-                                        isDatabaseNA = True
+                                        SkipNextOrderEnd = True
                                     End If
 
                                 ElseIf Mid(A_ProductsList(y), 1, C_CustomerAcc(POSKindNum).Length) = C_CustomerAcc(POSKindNum) Then
@@ -505,7 +503,7 @@ Partial Public Class frmLoadReceiptToDB
                                     ' ***** Proverava kraj fiskalne *****
                                     ' *********************************
                                 ElseIf Mid(A_ProductsList(y), 1, OrderEnd(POSKindNum).Length) = OrderEnd(POSKindNum) Then
-                                    If isDatabaseNA = False Then
+                                    If SkipNextOrderEnd = False Then
                                         If frmMain.BETA = True AndAlso frmMain.Verbose Then
                                             MsgBox(" <! Date/Time: " & Mid(A_ProductsList(y), 3, 14) & ", OrderSN: " & Mid(A_ProductsList(y), 17, 8) & vbCrLf & "y=" & CStr(y))
                                         End If
@@ -525,21 +523,21 @@ Partial Public Class frmLoadReceiptToDB
                                             ' default.
                                             For IDCount = 0 To ProductIDList.Count - 1
                                                 If frmMain.BETA = True AndAlso frmMain.Verbose Then
-                                                    MsgBox(".-= Product =-. " & "y=" & CStr(y) & vbCrLf & vbCrLf & "StoreNum=" & CStr(ZReport_StoreNum) & vbCrLf & "CashRegisterID=" & CStr(ZReport_CashRegisterID) & vbCrLf & "Zlvl=" & CStr(ZReport_ZLevel) & vbCrLf & "ZDateTime: " & ZReport_ZDate & "ZNum=" & CStr(ZReport_ZNum) & vbCrLf & "ProductID =" & ProductIDList(IDCount) & vbCrLf & "Product Title=" & ProductTitleList(IDCount) & vbCrLf & "Quantity: " & ProductKolicinaList(IDCount) & vbCrLf & "FullPrice=" & FullPriceList(IDCount) & vbCrLf & "VAT=" & ProductVATList(IDCount) & vbCrLf & "PaymentMethodID=" & CStr(PaymentMethod) & vbCrLf & "CustomerAcc =" & CStr(CustomerAcc) & vbCrLf & "Server =" & Waiter & vbCrLf & "MagneticKey =" & MagneticKey & vbCrLf & "OrderDateTime=" & OrderDateTime & vbCrLf & "OrderSN=" & OrderSN & vbCrLf & "FreeProductID: " & ProductDanasnjaFinansijskaKartica(IDCount) + vbCrLf & "Table: " & Table & vbCrLf & "DiscountID: " & ArrayBox(ItemFreeProductID) + vbCrLf & "isCustomerCard=" & isCustomerCard)
+                                                    MsgBox(".-= Product =-. " & "y=" & CStr(y) & vbCrLf & vbCrLf & "StoreNum=" & CStr(ZReport_StoreNum) & vbCrLf & "CashRegisterID=" & CStr(ZReport_CashRegisterID) & vbCrLf & "Zlvl=" & CStr(ZReport_ZLevel) & vbCrLf & "ZDateTime: " & ZReport_ZDate & "ZNum=" & CStr(ZReport_ZNum) & vbCrLf & "ProductID =" & ProductIDList(IDCount) & vbCrLf & "Product Title=" & ProductTitleList(IDCount) & vbCrLf & "Quantity: " & ProductKolicinaList(IDCount) & vbCrLf & "FullPrice=" & FullPriceList(IDCount) & vbCrLf & "VAT=" & ProductVATList(IDCount) & vbCrLf & "PaymentMethodID=" & CStr(PaymentMethod) & vbCrLf & "CustomerAcc =" & CStr(CustomerAcc) & vbCrLf & "Server =" & Waiter & vbCrLf & "MagneticKey =" & MagneticKey & vbCrLf & "OrderDateTime=" & OrderDateTime & vbCrLf & "OrderSN=" & OrderSN & vbCrLf & "FreeProductID: " & FreeProductIDList(IDCount) + vbCrLf & "Table: " & Table & vbCrLf & "DiscountID: " & ArrayBox(ItemDiscountID) + vbCrLf & "isCustomerCard=" & isCustomerCard)
                                                 End If
                                                 Row_Count_Purch += 1
                                                 NewPurchaseRow = dsSelData.Tables(DataBaseTables(DataBaseTablesNum.TablePurchased)).NewRow
 
-                                                If glbPurchStoreNum <> "" Then NewPurchaseRow(glbPurchStoreNum) = CInt(ZReport_StoreNum)
-                                                If glbPurchCashRegisterNum <> "" Then NewPurchaseRow(glbPurchCashRegisterNum) = CInt(ZReport_CashRegisterID)
-                                                If glbPurchZlvl <> "" Then NewPurchaseRow(glbPurchZlvl) = CInt(ZReport_ZLevel)
+                                                If glbPurchStoreNum <> "" Then NewPurchaseRow(glbPurchStoreNum) = ZReport_StoreNum
+                                                If glbPurchCashRegisterNum <> "" Then NewPurchaseRow(glbPurchCashRegisterNum) = ZReport_CashRegisterID
+                                                If glbPurchZlvl <> "" Then NewPurchaseRow(glbPurchZlvl) = ZReport_ZLevel
                                                 ' Parsing with the invariant culture keeps dates
                                                 ' independent of the thread culture that the price
                                                 ' parsing depends on.
                                                 If glbPurchZsDate <> "" Then NewPurchaseRow(glbPurchZsDate) = Date.ParseExact(ZReport_ZDate, "dd.MM.yyyy", CultureInfo.InvariantCulture)
-                                                If glbPurchZNum <> "" Then NewPurchaseRow(glbPurchZNum) = CInt(ZReport_ZNum)
+                                                If glbPurchZNum <> "" Then NewPurchaseRow(glbPurchZNum) = ZReport_ZNum
                                                 If glbPurchProductID <> "" Then NewPurchaseRow(glbPurchProductID) = CInt(ProductIDList(IDCount))
-                                                If glbPurchProductName <> "" Then NewPurchaseRow(glbPurchProductName) = CStr(ProductTitleList(IDCount))
+                                                If glbPurchProductName <> "" Then NewPurchaseRow(glbPurchProductName) = ProductTitleList(IDCount)
                                                 If glbPurchQuantity <> "" Then NewPurchaseRow(glbPurchQuantity) = CInt(ProductKolicinaList(IDCount))
                                                 If glbPurchFullPrice <> "" Then NewPurchaseRow(glbPurchFullPrice) = CDbl(FullPriceList(IDCount).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                                                 If glbPurchVAT <> "" Then NewPurchaseRow(glbPurchVAT) = CInt(ProductVATList(IDCount))
@@ -548,10 +546,10 @@ Partial Public Class frmLoadReceiptToDB
                                                 If glbPurchWaiter <> "" Then NewPurchaseRow(glbPurchWaiter) = Waiter
                                                 If glbPurchMagneticKey <> "" Then NewPurchaseRow(glbPurchMagneticKey) = MagneticKey
                                                 If glbPurchOrderDateTime <> "" Then NewPurchaseRow(glbPurchOrderDateTime) = Date.ParseExact(OrderDateTime, "dd-MM-yy HH:mm", CultureInfo.InvariantCulture)
-                                                If glbPurchOrderSN <> "" Then NewPurchaseRow(glbPurchOrderSN) = CStr(OrderSN)
-                                                If glbPurchFreeProdID <> "" Then NewPurchaseRow(glbPurchFreeProdID) = CInt(ProductDanasnjaFinansijskaKartica(IDCount))
+                                                If glbPurchOrderSN <> "" Then NewPurchaseRow(glbPurchOrderSN) = OrderSN
+                                                If glbPurchFreeProdID <> "" Then NewPurchaseRow(glbPurchFreeProdID) = CInt(FreeProductIDList(IDCount))
                                                 If glbPurchTable <> "" Then NewPurchaseRow(glbPurchTable) = Table
-                                                If glbPurchDiscountID <> "" Then NewPurchaseRow(glbPurchDiscountID) = ItemFreeProductID(IDCount)
+                                                If glbPurchDiscountID <> "" Then NewPurchaseRow(glbPurchDiscountID) = ItemDiscountID(IDCount)
                                                 If glbPurchCustomerCard <> "" Then NewPurchaseRow(glbPurchCustomerCard) = isCustomerCard
 
                                                 dsSelData.Tables(DataBaseTables(DataBaseTablesNum.TablePurchased)).Rows.Add(NewPurchaseRow)
@@ -565,26 +563,26 @@ Partial Public Class frmLoadReceiptToDB
 
                                             For IDDeletedCount = 0 To D_DeletedProductIDList.Count - 1
                                                 If frmMain.BETA = True AndAlso frmMain.Verbose Then
-                                                    MsgBox(".-= Deleted =-. " & "y=" & CStr(y) & vbCrLf & "StoreNum=" & CStr(ZReport_StoreNum) & vbCrLf & "CashRegisterID=" & CStr(ZReport_CashRegisterID) & vbCrLf & "Zlvl=" & CStr(ZReport_ZLevel) & vbCrLf & "ZDateTime: " & ZReport_ZDate & vbCrLf & "ZNum=" & CStr(ZReport_ZNum) & vbCrLf & "ProductID =" & D_DeletedProductIDList(IDDeletedCount) & vbCrLf & "Product Title=" & D_DeletedProductTitle(IDDeletedCount) & vbCrLf & "Quantity: " & D_DeletedProductKolicinaList(IDDeletedCount) & vbCrLf & "FullPrice=" & D_DeletedProductGotovinskaKartica(IDDeletedCount) & vbCrLf & "CustomerAcc =" & CStr(CustomerAcc) & vbCrLf & "Server =" & Waiter & vbCrLf & "MagneticKey =" & MagneticKey & vbCrLf & "OrderDateTime=" & OrderDateTime & vbCrLf & "OrderSN=" & OrderSN & vbCrLf & "Table: " & Table)
+                                                    MsgBox(".-= Deleted =-. " & "y=" & CStr(y) & vbCrLf & "StoreNum=" & CStr(ZReport_StoreNum) & vbCrLf & "CashRegisterID=" & CStr(ZReport_CashRegisterID) & vbCrLf & "Zlvl=" & CStr(ZReport_ZLevel) & vbCrLf & "ZDateTime: " & ZReport_ZDate & vbCrLf & "ZNum=" & CStr(ZReport_ZNum) & vbCrLf & "ProductID =" & D_DeletedProductIDList(IDDeletedCount) & vbCrLf & "Product Title=" & D_DeletedProductTitle(IDDeletedCount) & vbCrLf & "Quantity: " & D_DeletedProductKolicinaList(IDDeletedCount) & vbCrLf & "FullPrice=" & D_DeletedFullPriceList(IDDeletedCount) & vbCrLf & "CustomerAcc =" & CStr(CustomerAcc) & vbCrLf & "Server =" & Waiter & vbCrLf & "MagneticKey =" & MagneticKey & vbCrLf & "OrderDateTime=" & OrderDateTime & vbCrLf & "OrderSN=" & OrderSN & vbCrLf & "Table: " & Table)
                                                 End If
                                                 RowCountDel += 1
 
                                                 NewDeletedRow = dsDelData.Tables(DataBaseTables(DataBaseTablesNum.TableDeleted)).NewRow
 
                                                 If glbDelStoreNum <> "" Then NewDeletedRow(glbDelStoreNum) = ZReport_StoreNum
-                                                If glbDelCashRegisterNum <> "" Then NewDeletedRow(glbDelCashRegisterNum) = CInt(ZReport_CashRegisterID)
-                                                If glbDelZlvl <> "" Then NewDeletedRow(glbDelZlvl) = CInt(ZReport_ZLevel)
+                                                If glbDelCashRegisterNum <> "" Then NewDeletedRow(glbDelCashRegisterNum) = ZReport_CashRegisterID
+                                                If glbDelZlvl <> "" Then NewDeletedRow(glbDelZlvl) = ZReport_ZLevel
                                                 If glbDelZsDate <> "" Then NewDeletedRow(glbDelZsDate) = Date.ParseExact(ZReport_ZDate, "dd.MM.yyyy", CultureInfo.InvariantCulture)
-                                                If glbDelZNum <> "" Then NewDeletedRow(glbDelZNum) = CInt(ZReport_ZNum)
+                                                If glbDelZNum <> "" Then NewDeletedRow(glbDelZNum) = ZReport_ZNum
                                                 If glbDelProductID <> "" Then NewDeletedRow(glbDelProductID) = CInt(D_DeletedProductIDList(IDDeletedCount))
                                                 If glbDelProductName <> "" Then NewDeletedRow(glbDelProductName) = D_DeletedProductTitle(IDDeletedCount)
                                                 If glbDelQuantity <> "" Then NewDeletedRow(glbDelQuantity) = CInt(D_DeletedProductKolicinaList(IDDeletedCount))
-                                                If glbDelFullPrice <> "" Then NewDeletedRow(glbDelFullPrice) = CDbl(D_DeletedProductGotovinskaKartica(IDDeletedCount).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                                                If glbDelFullPrice <> "" Then NewDeletedRow(glbDelFullPrice) = CDbl(D_DeletedFullPriceList(IDDeletedCount).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                                                 If glbDelCustomerAcc <> "" Then NewDeletedRow(glbDelCustomerAcc) = CustomerAcc
                                                 If glbDelWaiter <> "" Then NewDeletedRow(glbDelWaiter) = Waiter
                                                 If glbDelMagneticKey <> "" Then NewDeletedRow(glbDelMagneticKey) = MagneticKey
                                                 If glbDelOrderDateTime <> "" Then NewDeletedRow(glbDelOrderDateTime) = Date.ParseExact(OrderDateTime, "dd-MM-yy HH:mm", CultureInfo.InvariantCulture)
-                                                If glbDelOrderSN <> "" Then NewDeletedRow(glbDelOrderSN) = CStr(OrderSN)
+                                                If glbDelOrderSN <> "" Then NewDeletedRow(glbDelOrderSN) = OrderSN
                                                 If glbDelTable <> "" Then NewDeletedRow(glbDelTable) = Table
 
                                                 dsDelData.Tables(DataBaseTables(DataBaseTablesNum.TableDeleted)).Rows.Add(NewDeletedRow)
@@ -595,7 +593,7 @@ Partial Public Class frmLoadReceiptToDB
 
                                             For IDReturnedCount = 0 To L_ReturnedProductIDList.Count - 1
                                                 If frmMain.BETA = True AndAlso frmMain.Verbose Then
-                                                    MsgBox(".-= Returned =-. y=" & CStr(y) & vbCrLf & "StoreNum:" & CStr(ZReport_StoreNum) & vbCrLf & "CashRegisterID:" & CStr(ZReport_CashRegisterID) & vbCrLf & "Zlvl=" & CStr(ZReport_ZLevel) & vbCrLf & "ZDateTime: " & ZReport_ZDate & vbCrLf & "ZNum=" & CStr(ZReport_ZNum) & vbCrLf & "ProductID =" & L_ReturnedProductIDList(IDReturnedCount) & vbCrLf & "Product Title=" & L_ReturnedProductTitle(IDReturnedCount) & vbCrLf & "Quantity: " & L_ReturnedProductKolicinaList(IDReturnedCount) & vbCrLf & "FullPrice=" & L_ReturnedFullPriceList(IDReturnedCount) & vbCrLf & "CustomerAcc =" & CStr(CustomerAcc) & vbCrLf & "Server =" & Waiter & vbCrLf & "MagneticKey =" & MagneticKey & vbCrLf & "OrderDateTime=" & OrderDateTime & vbCrLf & "OrderSN=" & OrderSN + vbCrLf & "Table: " & CStr(Table) + vbCrLf & "Discarded: " & L_ReturnedProductGotovinskaKartica(IDReturnedCount))
+                                                    MsgBox(".-= Returned =-. y=" & CStr(y) & vbCrLf & "StoreNum:" & CStr(ZReport_StoreNum) & vbCrLf & "CashRegisterID:" & CStr(ZReport_CashRegisterID) & vbCrLf & "Zlvl=" & CStr(ZReport_ZLevel) & vbCrLf & "ZDateTime: " & ZReport_ZDate & vbCrLf & "ZNum=" & CStr(ZReport_ZNum) & vbCrLf & "ProductID =" & L_ReturnedProductIDList(IDReturnedCount) & vbCrLf & "Product Title=" & L_ReturnedProductTitle(IDReturnedCount) & vbCrLf & "Quantity: " & L_ReturnedProductKolicinaList(IDReturnedCount) & vbCrLf & "FullPrice=" & L_ReturnedFullPriceList(IDReturnedCount) & vbCrLf & "CustomerAcc =" & CStr(CustomerAcc) & vbCrLf & "Server =" & Waiter & vbCrLf & "MagneticKey =" & MagneticKey & vbCrLf & "OrderDateTime=" & OrderDateTime & vbCrLf & "OrderSN=" & OrderSN + vbCrLf & "Table: " & CStr(Table) + vbCrLf & "Discarded: " & L_ReturnedDiscardedList(IDReturnedCount))
                                                 End If
 
                                                 RowCountRet += 1
@@ -605,48 +603,48 @@ Partial Public Class frmLoadReceiptToDB
                                                 If glbRetCashRegisterNum <> "" Then NewReturnedRow(glbRetCashRegisterNum) = ZReport_CashRegisterID
                                                 If glbRetZlvl <> "" Then NewReturnedRow(glbRetZlvl) = ZReport_ZLevel
                                                 If glbRetZsDate <> "" Then NewReturnedRow(glbRetZsDate) = Date.ParseExact(ZReport_ZDate, "dd.MM.yyyy", CultureInfo.InvariantCulture)
-                                                If glbRetZNum <> "" Then NewReturnedRow(glbRetZNum) = CInt(ZReport_ZNum)
+                                                If glbRetZNum <> "" Then NewReturnedRow(glbRetZNum) = ZReport_ZNum
                                                 If glbRetProductID <> "" Then NewReturnedRow(glbRetProductID) = CInt(L_ReturnedProductIDList(IDReturnedCount))
-                                                If glbRetProductName <> "" Then NewReturnedRow(glbRetProductName) = CStr(L_ReturnedProductTitle(IDReturnedCount))
+                                                If glbRetProductName <> "" Then NewReturnedRow(glbRetProductName) = L_ReturnedProductTitle(IDReturnedCount)
                                                 If glbRetQuantity <> "" Then NewReturnedRow(glbRetQuantity) = CInt(L_ReturnedProductKolicinaList(IDReturnedCount))
                                                 If glbRetFullPrice <> "" Then NewReturnedRow(glbRetFullPrice) = CDbl(L_ReturnedFullPriceList(IDReturnedCount).Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                                                 If glbRetCustomerAcc <> "" Then NewReturnedRow(glbRetCustomerAcc) = CustomerAcc
                                                 If glbRetWaiter <> "" Then NewReturnedRow(glbRetWaiter) = Waiter
                                                 If glbRetMagneticKey <> "" Then NewReturnedRow(glbRetMagneticKey) = MagneticKey
                                                 If glbRetOrderDateTime <> "" Then NewReturnedRow(glbRetOrderDateTime) = Date.ParseExact(OrderDateTime, "dd-MM-yy HH:mm", CultureInfo.InvariantCulture)
-                                                If glbRetOrderSN <> "" Then NewReturnedRow(glbRetOrderSN) = CStr(OrderSN)
+                                                If glbRetOrderSN <> "" Then NewReturnedRow(glbRetOrderSN) = OrderSN
                                                 If glbRetTable <> "" Then NewReturnedRow(glbRetTable) = Table
-                                                If glbRetDiscarded <> "" Then NewReturnedRow(glbRetDiscarded) = CInt(L_ReturnedProductGotovinskaKartica(IDReturnedCount))
+                                                If glbRetDiscarded <> "" Then NewReturnedRow(glbRetDiscarded) = CInt(L_ReturnedDiscardedList(IDReturnedCount))
 
                                                 dsReturnData.Tables(DataBaseTables(DataBaseTablesNum.TableReturned)).Rows.Add(NewReturnedRow)
                                             Next
                                         End If
 
-                                        If AllItemFullPrice.Count > 0 Then
+                                        If DiscountFullPriceList.Count > 0 Then
 
                                             ' Discount rows are written by index from
-                                            ' AllItemFullPrice, DiscountID and Discount together.
-                                            For LastDiscountIDcount = 0 To AllItemFullPrice.Count - 1
+                                            ' DiscountFullPriceList, DiscountID and DiscountVATList together.
+                                            For LastDiscountIDcount = 0 To DiscountFullPriceList.Count - 1
                                                 If frmMain.BETA = True AndAlso frmMain.Verbose Then
-                                                    MsgBox(".-= Discount =-. y=" & CStr(y) & vbCrLf & "StoreNum:" & CStr(ZReport_StoreNum) & vbCrLf & "CashRegisterID:" & CStr(ZReport_CashRegisterID) & vbCrLf & "Zlvl=" & CStr(ZReport_ZLevel) & vbCrLf & "ZDate: " & ZReport_ZDate & vbCrLf & "Payment Method: " & CStr(PaymentMethod) & vbCrLf & "FullPrice=" & CStr(AllItemFullPrice(LastDiscountIDcount)))
+                                                    MsgBox(".-= Discount =-. y=" & CStr(y) & vbCrLf & "StoreNum:" & CStr(ZReport_StoreNum) & vbCrLf & "CashRegisterID:" & CStr(ZReport_CashRegisterID) & vbCrLf & "Zlvl=" & CStr(ZReport_ZLevel) & vbCrLf & "ZDate: " & ZReport_ZDate & vbCrLf & "Payment Method: " & CStr(PaymentMethod) & vbCrLf & "FullPrice=" & CStr(DiscountFullPriceList(LastDiscountIDcount)))
                                                 End If
                                                 RowCountDisc += 1
                                                 NewDiscountRow = dsDiscountData.Tables(DataBaseTables(DataBaseTablesNum.TableDiscounts)).NewRow
 
-                                                If glbDiscDiscountID <> "" Then NewDiscountRow(glbDiscDiscountID) = CStr(DiscountID(LastDiscountIDcount))
-                                                If glbDiscZNum <> "" Then NewDiscountRow(glbDiscZNum) = CInt(ZReport_ZNum)
-                                                If glbDiscStoreNum <> "" Then NewDiscountRow(glbDiscStoreNum) = CInt(ZReport_StoreNum)
-                                                If glbDiscCashRegisterNum <> "" Then NewDiscountRow(glbDiscCashRegisterNum) = CInt(ZReport_CashRegisterID)
-                                                If glbDiscZlvl <> "" Then NewDiscountRow(glbDiscZlvl) = CInt(ZReport_ZLevel)
+                                                If glbDiscDiscountID <> "" Then NewDiscountRow(glbDiscDiscountID) = DiscountID(LastDiscountIDcount)
+                                                If glbDiscZNum <> "" Then NewDiscountRow(glbDiscZNum) = ZReport_ZNum
+                                                If glbDiscStoreNum <> "" Then NewDiscountRow(glbDiscStoreNum) = ZReport_StoreNum
+                                                If glbDiscCashRegisterNum <> "" Then NewDiscountRow(glbDiscCashRegisterNum) = ZReport_CashRegisterID
+                                                If glbDiscZlvl <> "" Then NewDiscountRow(glbDiscZlvl) = ZReport_ZLevel
                                                 If glbDiscZsDate <> "" Then NewDiscountRow(glbDiscZsDate) = Date.ParseExact(ZReport_ZDate, "dd.MM.yyyy", CultureInfo.InvariantCulture)
-                                                If glbDiscVAT <> "" Then NewDiscountRow(glbDiscVAT) = Discount(LastDiscountIDcount)
+                                                If glbDiscVAT <> "" Then NewDiscountRow(glbDiscVAT) = DiscountVATList(LastDiscountIDcount)
                                                 If glbDiscPaymentMethod <> "" Then NewDiscountRow(glbDiscPaymentMethod) = PaymentMethod
-                                                If glbDiscFullPrice <> "" Then NewDiscountRow(glbDiscFullPrice) = CDbl(AllItemFullPrice(LastDiscountIDcount))
+                                                If glbDiscFullPrice <> "" Then NewDiscountRow(glbDiscFullPrice) = DiscountFullPriceList(LastDiscountIDcount)
                                                 If glbDiscServer <> "" Then NewDiscountRow(glbDiscServer) = Waiter
                                                 If glbDiscMagneticKey <> "" Then NewDiscountRow(glbDiscMagneticKey) = MagneticKey
                                                 If glbDiscOrderDateTime <> "" Then NewDiscountRow(glbDiscOrderDateTime) = Date.ParseExact(OrderDateTime, "dd-MM-yy HH:mm", CultureInfo.InvariantCulture)
-                                                If glbDiscOrderSN <> "" Then NewDiscountRow(glbDiscOrderSN) = CStr(OrderSN)
-                                                If glbDiscTable <> "" Then NewDiscountRow(glbDiscTable) = CInt(Table)
+                                                If glbDiscOrderSN <> "" Then NewDiscountRow(glbDiscOrderSN) = OrderSN
+                                                If glbDiscTable <> "" Then NewDiscountRow(glbDiscTable) = Table
 
                                                 dsDiscountData.Tables(DataBaseTables(DataBaseTablesNum.TableDiscounts)).Rows.Add(NewDiscountRow)
                                             Next
@@ -665,35 +663,35 @@ Partial Public Class frmLoadReceiptToDB
                                         OrderDateTime = ""
                                         OrderSN = ""
                                         Table = 0
-                                        ProductDanasnjaFinansijskaKartica.Clear()
+                                        FreeProductIDList.Clear()
                                         ProductIDList.Clear()
                                         ProductKolicinaList.Clear()
                                         FullPriceList.Clear()
                                         ProductVATList.Clear()
                                         ProductTitleList.Clear()
-                                        ItemFreeProductID.Clear()
+                                        ItemDiscountID.Clear()
 
                                         D_DeletedProductIDList.Clear()
                                         D_DeletedProductKolicinaList.Clear()
-                                        D_DeletedProductGotovinskaKartica.Clear()
+                                        D_DeletedFullPriceList.Clear()
                                         D_DeletedProductTitle.Clear()
 
                                         L_ReturnedProductIDList.Clear()
                                         L_ReturnedProductKolicinaList.Clear()
                                         L_ReturnedFullPriceList.Clear()
                                         L_ReturnedProductTitle.Clear()
-                                        L_ReturnedProductGotovinskaKartica.Clear()
+                                        L_ReturnedDiscardedList.Clear()
 
-                                        Discount.Clear()
-                                        AllItemFullPrice.Clear()
+                                        DiscountVATList.Clear()
+                                        DiscountFullPriceList.Clear()
                                         DiscountID.Clear()
 
                                     Else
                                         ' This is the order-end line skipped after a B line. It
-                                        ' clears isDatabaseNA only, so anything collected since
+                                        ' clears SkipNextOrderEnd only, so anything collected since
                                         ' stays in the lists and is written at the following order
                                         ' end.
-                                        isDatabaseNA = False
+                                        SkipNextOrderEnd = False
                                     End If
                                 End If
 
@@ -741,7 +739,7 @@ Partial Public Class frmLoadReceiptToDB
             End If
         Catch ex As Exception
             objConnection.Close()
-            e.Result = ex.Message.ToString
+            e.Result = ex.Message
             CreateCrushFile(ex, True, "", MsgBoxStyle.Exclamation)
         End Try
     End Sub
