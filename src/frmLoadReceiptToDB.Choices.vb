@@ -242,7 +242,7 @@ Partial Public Class frmLoadReceiptToDB
                             ' digits, so one file with a listed extension but another name layout
                             ' aborts the whole filter. cbZlvl_SelectedIndexChanged catches it and
                             ' writes a crash file.
-                            If CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 8, 1), Integer) = CType(Zlvl.Items(Zlvl.SelectedIndex), Integer) Then
+                            If CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 8, 1), Integer) = CType(Zlvl.Items(Zlvl.SelectedIndex), Integer) Then
                                 .lstSelectedZFiles.Add(.lstZFiles(i))
                             End If
 
@@ -254,7 +254,7 @@ Partial Public Class frmLoadReceiptToDB
                     .lstSelectedZFiles.Clear()
                     For i = 0 To .lstZFiles.Count - 1 Step 1
 
-                        If CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 5, 3), Integer) = CType(CashRegisterNum.Items(CashRegisterNum.SelectedIndex), Integer) Then
+                        If CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 5, 3), Integer) = CType(CashRegisterNum.Items(CashRegisterNum.SelectedIndex), Integer) Then
                             .lstSelectedZFiles.Add(.lstZFiles(i))
                         End If
 
@@ -265,8 +265,8 @@ Partial Public Class frmLoadReceiptToDB
                     .lstSelectedZFiles.Clear()
                     For i = 0 To .lstZFiles.Count - 1 Step 1
 
-                        If CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 5, 3), Integer) = CType(CashRegisterNum.Items(CashRegisterNum.SelectedIndex), Integer) And _
-                           CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 8, 1), Integer) = CType(Zlvl.Items(Zlvl.SelectedIndex), Integer) Then
+                        If CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 5, 3), Integer) = CType(CashRegisterNum.Items(CashRegisterNum.SelectedIndex), Integer) And _
+                           CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 8, 1), Integer) = CType(Zlvl.Items(Zlvl.SelectedIndex), Integer) Then
                             .lstSelectedZFiles.Add(.lstZFiles(i))
                         End If
 
@@ -280,7 +280,7 @@ Partial Public Class frmLoadReceiptToDB
                         .lstSelectedZFiles.Clear()
                         For i = 0 To .lstZFiles.Count - 1 Step 1
 
-                            If CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 1, 4), Integer) = CType(StoreNum.Items(StoreNum.SelectedIndex), Integer) Then
+                            If CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 1, 4), Integer) = CType(StoreNum.Items(StoreNum.SelectedIndex), Integer) Then
                                 .lstSelectedZFiles.Add(.lstZFiles(i))
                             End If
 
@@ -295,8 +295,8 @@ Partial Public Class frmLoadReceiptToDB
                         .lstSelectedZFiles.Clear()
                         For i = 0 To .lstZFiles.Count - 1 Step 1
 
-                            If CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 1, 4), Integer) = CType(StoreNum.Items(StoreNum.SelectedIndex), Integer) And _
-                               CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 8, 1), Integer) = CType(Zlvl.Items(Zlvl.SelectedIndex), Integer) Then
+                            If CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 1, 4), Integer) = CType(StoreNum.Items(StoreNum.SelectedIndex), Integer) And _
+                               CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 8, 1), Integer) = CType(Zlvl.Items(Zlvl.SelectedIndex), Integer) Then
                                 .lstSelectedZFiles.Add(.lstZFiles(i))
                             End If
                         Next
@@ -306,8 +306,8 @@ Partial Public Class frmLoadReceiptToDB
                     .lstSelectedZFiles.Clear()
                     For i = 0 To .lstZFiles.Count - 1 Step 1
 
-                        If CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 1, 4), Integer) = CType(StoreNum.Items(StoreNum.SelectedIndex), Integer) And _
-                           CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 5, 3), Integer) = CType(CashRegisterNum.Items(CashRegisterNum.SelectedIndex), Integer) Then
+                        If CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 1, 4), Integer) = CType(StoreNum.Items(StoreNum.SelectedIndex), Integer) And _
+                           CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 5, 3), Integer) = CType(CashRegisterNum.Items(CashRegisterNum.SelectedIndex), Integer) Then
                             .lstSelectedZFiles.Add(.lstZFiles(i))
                         End If
                     Next
@@ -316,9 +316,9 @@ Partial Public Class frmLoadReceiptToDB
                     .lstSelectedZFiles.Clear()
                     For i = 0 To .lstZFiles.Count - 1 Step 1
 
-                        If CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 1, 4), Integer) = CType(StoreNum.Items(StoreNum.SelectedIndex), Integer) And _
-                           CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 5, 3), Integer) = CType(CashRegisterNum.Items(CashRegisterNum.SelectedIndex), Integer) And _
-                           CType(Mid(.lstZFiles(i).ToString.Substring(strZPath.Length), 8, 1), Integer) = CType(Zlvl.Items(Zlvl.SelectedIndex), Integer) Then
+                        If CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 1, 4), Integer) = CType(StoreNum.Items(StoreNum.SelectedIndex), Integer) And _
+                           CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 5, 3), Integer) = CType(CashRegisterNum.Items(CashRegisterNum.SelectedIndex), Integer) And _
+                           CType(Mid(.lstZFiles(i).Substring(strZPath.Length), 8, 1), Integer) = CType(Zlvl.Items(Zlvl.SelectedIndex), Integer) Then
                             .lstSelectedZFiles.Add(.lstZFiles(i))
                         End If
                     Next
@@ -357,7 +357,7 @@ Partial Public Class frmLoadReceiptToDB
 	End Sub
 
     Public Sub LoadStoreNumbersValues(ByVal frm As frmLoadReceiptToDB)
-        Dim Index_As_Integer As Integer
+        Dim i As Integer
         ' --------------------------------------------------------------------------------------------------------------
         '										Form: frmLoadReceiptToDB
         '                       Sub: Used to Load values into combobox StoreNum
@@ -372,16 +372,16 @@ Partial Public Class frmLoadReceiptToDB
                 ' removed, since the array has a fixed length. The compare takes as many
                 ' right-hand characters as the extension has and ignores case.
                 For z As Integer = .ZFiles.Length - 1 To 0 Step -1
-                    Dim CheckIfExet As Boolean = False
+                    Dim HasZExtension As Boolean = False
                     For Index = 0 To ZsFileExt(POSKindNum).Count - 1
-                        Dim Cmpre_Exet As String = ZsFileExt(POSKindNum).Item(Index).ToUpper
-                        If GetSubStr(.ZFiles(z), Cmpre_Exet.Length, "Right", -1).ToUpper = Cmpre_Exet Then
-                            CheckIfExet = True
+                        Dim ZExtension As String = ZsFileExt(POSKindNum).Item(Index).ToUpper
+                        If GetSubStr(.ZFiles(z), ZExtension.Length, "Right", -1).ToUpper = ZExtension Then
+                            HasZExtension = True
                             Exit For
                         End If
                     Next
 
-                    If CheckIfExet = False Then
+                    If HasZExtension = False Then
                         .ZFiles(z) = ""
                     End If
                 Next
@@ -405,9 +405,9 @@ Partial Public Class frmLoadReceiptToDB
                     ' AlreadyLoaded keeps a store number from being added twice. It is filled
                     ' through AlreadyLoadedIndex, so the folder may hold at most
                     ' AlreadyLoaded.Length distinct store numbers.
-                    If Not .AlreadyLoaded.Contains(CType(Mid(.lstZFiles.Item(Index).ToString.Substring(strZPath.Length), 1, 4), Integer)) Then
-                        .cbStoreNum.Items.Add(CType(Mid(.lstZFiles.Item(Index).ToString.Substring(strZPath.Length), 1, 4), Integer))
-                        .AlreadyLoaded(.AlreadyLoadedIndex) = CType(Mid(.lstZFiles.Item(Index).ToString.Substring(strZPath.Length), 1, 4), Integer)
+                    If Not .AlreadyLoaded.Contains(CType(Mid(.lstZFiles.Item(Index).Substring(strZPath.Length), 1, 4), Integer)) Then
+                        .cbStoreNum.Items.Add(CType(Mid(.lstZFiles.Item(Index).Substring(strZPath.Length), 1, 4), Integer))
+                        .AlreadyLoaded(.AlreadyLoadedIndex) = CType(Mid(.lstZFiles.Item(Index).Substring(strZPath.Length), 1, 4), Integer)
                         .AlreadyLoadedIndex += 1
                     End If
                 Next
@@ -420,8 +420,8 @@ Partial Public Class frmLoadReceiptToDB
 
 
             ' The list is reset after use so the next call starts with no stores counted.
-            For Index_As_Integer = 0 To .AlreadyLoaded.Length - 1
-                .AlreadyLoaded(Index_As_Integer) = Nothing
+            For i = 0 To .AlreadyLoaded.Length - 1
+                .AlreadyLoaded(i) = Nothing
             Next
             .AlreadyLoadedIndex = 0
         End With

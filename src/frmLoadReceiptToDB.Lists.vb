@@ -5,12 +5,7 @@ Imports System.ComponentModel
 Partial Public Class frmLoadReceiptToDB
     Inherits System.Windows.Forms.Form
 
-    'Hold Language strings
-    'Check if zlvl file has been loaded before or not.
-    'New List to Hold Selected Z Files
-
 #Region "Subs"
-    'Brand New Function To load all files.
     Public Sub btnRefresh_Click() Handles btnRefresh.Click
         Do
             protectGeneral = True
@@ -59,7 +54,7 @@ Partial Public Class frmLoadReceiptToDB
     Public Delegate Sub SetCurrentFileStrValueCallback(ByVal Value As String)
     Public Sub LoadZlvlValues(ByVal StoreNumber As String, ByVal BoxNumber As String, ByVal frm As frmLoadReceiptToDB)
         With frm
-            Dim X, X1, X2, X3, X6, X7 As Integer
+            Dim X, X1, X2, SwapValue, X6, X7 As Integer
             'Z1024 Special --- cbStoreNumber = Last, Only Add ZFiles to the listbox of : strZPath
             If (StoreNumber = .cbStoreNum.Items(.cbStoreNum.Items.Count - 1).ToString) Then
                 If (BoxNumber = .cbBoxNum.Items(.cbBoxNum.Items.Count - 1).ToString) Then 'cbBoxNumber = Last
@@ -70,8 +65,8 @@ Partial Public Class frmLoadReceiptToDB
                         ' 1-based, so characters 1-4 are the store, 5-7 the register and 8 the
                         ' closing level. For example, "00120035..." gives store 12, register 3 and
                         ' level 5. CInt throws if any of these characters is not a digit.
-                        If Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 8, 1)))) Then
-                            .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 8, 1))
+                        If Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 8, 1)))) Then
+                            .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 8, 1))
                             .AlreadyLoadedIndex += 1
                         End If
                     Next
@@ -79,9 +74,9 @@ Partial Public Class frmLoadReceiptToDB
                     For X1 = 0 To .AlreadyLoadedIndex
                         For X2 = 0 To .AlreadyLoadedIndex - 1
                             If (.AlreadyLoaded(X2) > .AlreadyLoaded(X2 + 1)) Then
-                                X3 = .AlreadyLoaded(X2)
+                                SwapValue = .AlreadyLoaded(X2)
                                 .AlreadyLoaded(X2) = .AlreadyLoaded(X2 + 1)
-                                .AlreadyLoaded(X2 + 1) = X3
+                                .AlreadyLoaded(X2 + 1) = SwapValue
                             End If
                         Next
                     Next
@@ -109,9 +104,9 @@ Partial Public Class frmLoadReceiptToDB
                     Else
                         For X = 0 To .lstZFiles.Count - 1
                             ' Only files of the chosen register are looked at, in every store.
-                            If CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 5, 3)) = CInt(BoxNumber) And
-                                Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 8, 1)))) Then
-                                .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 8, 1))
+                            If CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 5, 3)) = CInt(BoxNumber) And
+                                Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 8, 1)))) Then
+                                .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 8, 1))
                                 .AlreadyLoadedIndex += 1
                             End If
                         Next
@@ -119,9 +114,9 @@ Partial Public Class frmLoadReceiptToDB
                         For X1 = 0 To .AlreadyLoadedIndex
                             For X2 = 0 To .AlreadyLoadedIndex - 1
                                 If (.AlreadyLoaded(X2) > .AlreadyLoaded(X2 + 1)) Then
-                                    X3 = .AlreadyLoaded(X2)
+                                    SwapValue = .AlreadyLoaded(X2)
                                     .AlreadyLoaded(X2) = .AlreadyLoaded(X2 + 1)
-                                    .AlreadyLoaded(X2 + 1) = X3
+                                    .AlreadyLoaded(X2 + 1) = SwapValue
                                 End If
                             Next
                         Next
@@ -147,9 +142,9 @@ Partial Public Class frmLoadReceiptToDB
                     'Find All Zlvl Files
                     For X = 0 To .lstZFiles.Count - 1
                         ' Only files of the chosen store are looked at, across all registers.
-                        If CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 1, 4)) = CInt(StoreNumber) And
-                            Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 8, 1)))) Then
-                            .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 8, 1))
+                        If CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 1, 4)) = CInt(StoreNumber) And
+                            Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 8, 1)))) Then
+                            .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 8, 1))
                             .AlreadyLoadedIndex += 1
                         End If
                     Next
@@ -157,9 +152,9 @@ Partial Public Class frmLoadReceiptToDB
                     For X1 = 0 To .AlreadyLoadedIndex
                         For X2 = 0 To .AlreadyLoadedIndex - 1
                             If (.AlreadyLoaded(X2) > .AlreadyLoaded(X2 + 1)) Then
-                                X3 = .AlreadyLoaded(X2)
+                                SwapValue = .AlreadyLoaded(X2)
                                 .AlreadyLoaded(X2) = .AlreadyLoaded(X2 + 1)
-                                .AlreadyLoaded(X2 + 1) = X3
+                                .AlreadyLoaded(X2 + 1) = SwapValue
                             End If
                         Next
                     Next
@@ -185,10 +180,10 @@ Partial Public Class frmLoadReceiptToDB
                     'Z1024 Special --- cbStoreNumber = Selected, cbBoxNumber = Selected
                     For X = 0 To .lstZFiles.Count - 1
                         ' Both store and register must match before a level is taken.
-                        If CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 1, 4)) = CInt(StoreNumber) And
-                            CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 5, 3)) = CInt(BoxNumber) And
-                            Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 8, 1)))) Then
-                            .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 8, 1))
+                        If CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 1, 4)) = CInt(StoreNumber) And
+                            CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 5, 3)) = CInt(BoxNumber) And
+                            Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 8, 1)))) Then
+                            .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 8, 1))
                             .AlreadyLoadedIndex += 1
                         End If
                     Next
@@ -196,9 +191,9 @@ Partial Public Class frmLoadReceiptToDB
                     For X1 = 0 To .AlreadyLoadedIndex
                         For X2 = 0 To .AlreadyLoadedIndex - 1
                             If (.AlreadyLoaded(X2) > .AlreadyLoaded(X2 + 1)) Then
-                                X3 = .AlreadyLoaded(X2)
+                                SwapValue = .AlreadyLoaded(X2)
                                 .AlreadyLoaded(X2) = .AlreadyLoaded(X2 + 1)
-                                .AlreadyLoaded(X2 + 1) = X3
+                                .AlreadyLoaded(X2 + 1) = SwapValue
                             End If
                         Next
                     Next
@@ -227,7 +222,7 @@ Partial Public Class frmLoadReceiptToDB
                 MsgBox(.strLanguage_LoadReceiptToDB(43))
             Else
                 For intX = 0 To .lstSelectedZFiles.Count - 1
-                    .txtSelectedZFiles.Text &= vbCrLf & .lstSelectedZFiles.Item(intX).ToString
+                    .txtSelectedZFiles.Text &= vbCrLf & .lstSelectedZFiles.Item(intX)
                 Next
                 ' Each line was added with a leading vbCrLf, so the first two characters are
                 ' dropped. For example, "a" and "b" build CRLF a CRLF b, which becomes "a CRLF b",
@@ -263,9 +258,9 @@ Partial Public Class frmLoadReceiptToDB
                 For X = 0 To .lstZFiles.Count - 1
                     ' A register or level of 0 is never added, because unused slots already hold 0
                     ' and Contains finds them.
-                    If Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 5, 3)))) Then
-                        .cbBoxNum.Items.Add(CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 5, 3)))
-                        .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 5, 3))
+                    If Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 5, 3)))) Then
+                        .cbBoxNum.Items.Add(CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 5, 3)))
+                        .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 5, 3))
                         .AlreadyLoadedIndex += 1
                     End If
                 Next
@@ -298,9 +293,9 @@ Partial Public Class frmLoadReceiptToDB
                 'Z1024 Special --- cbStoreNumber = Selected
                 For X = 0 To .lstZFiles.Count - 1
                     ' The register number is taken only from files of the chosen store.
-                    If Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 5, 3)))) And CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 1, 4)) = CInt(StoreNumber) Then
-                        .cbBoxNum.Items.Add(CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 5, 3)))
-                        .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).ToString.Substring(strZPath.Length), 5, 3))
+                    If Not (.AlreadyLoaded.Contains(CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 5, 3)))) And CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 1, 4)) = CInt(StoreNumber) Then
+                        .cbBoxNum.Items.Add(CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 5, 3)))
+                        .AlreadyLoaded(.AlreadyLoadedIndex) = CInt(Mid(.lstZFiles(X).Substring(strZPath.Length), 5, 3))
                         .AlreadyLoadedIndex += 1
                     End If
                 Next
@@ -344,14 +339,12 @@ Partial Public Class frmLoadReceiptToDB
 #End Region
 
     Private Sub txtReceiptPath_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtReceiptPath.TextChanged
-        Dim strTemp As String = txtReceiptPath.Text
-        Dim boolTemp As Boolean = False
-        Dim strTemp2 As String = doProperPathName(doResolveWildNames(strTemp, boolTemp))
+        Dim ResolvedPath As String = doProperPathName(doResolveWildNames(txtReceiptPath.Text, False))
         ' An empty box or a folder that does not exist disables loading and falls back to
         ' strDefZPath. A valid folder becomes strZPath and refills the lists on each change.
-        If Not (txtReceiptPath.Text = String.Empty) AndAlso Directory.Exists(strTemp2) Then
+        If Not (txtReceiptPath.Text = String.Empty) AndAlso Directory.Exists(ResolvedPath) Then
             btnLoadReceiptToDB.Enabled = True
-            strZPath = strTemp2
+            strZPath = ResolvedPath
             btnRefresh_Click()
         Else
             btnLoadReceiptToDB.Enabled = False

@@ -53,7 +53,7 @@ Partial Public Class frmLoadReceiptToDB
                         '------------------------------------------------------------------------------------------
                         btnLoadReceiptToDB.Enabled = False
                         ' These controls stay disabled while a job runs. They are re-enabled only
-                        ' at dang or in the Catch block.
+                        ' at NothingToLoad or in the Catch block.
                         btnClearDatabase.Enabled = False
                         btnExit.Enabled = False
 
@@ -77,8 +77,8 @@ Partial Public Class frmLoadReceiptToDB
                         '------------------------------------------------------------------------------------------
 
                         Dim i As Integer
-                        Dim strds As String
-                        Dim dtds As DateTime
+                        Dim strZDate As String
+                        Dim dtZDate As DateTime
 
                         If File.Exists(DataBaseFile) Then
                             If Directory.Exists(strZPath) Then
@@ -96,11 +96,11 @@ Partial Public Class frmLoadReceiptToDB
                                             ' 1-4, month in 5-6 and day in 7-8, then rebuilt as
                                             ' "dd.MM.yyyy". ParseExact throws on anything else,
                                             ' and the Catch block then closes the form.
-                                            strds = Mid(ZFileDate(strSelectedZFiles(i)), 7, 2) & "." & Mid(ZFileDate(strSelectedZFiles(i)), 5, 2) & "." & Mid(ZFileDate(strSelectedZFiles(i)), 1, 4)
+                                            strZDate = Mid(ZFileDate(strSelectedZFiles(i)), 7, 2) & "." & Mid(ZFileDate(strSelectedZFiles(i)), 5, 2) & "." & Mid(ZFileDate(strSelectedZFiles(i)), 1, 4)
 
-                                            dtds = DateTime.ParseExact(strds, "dd.MM.yyyy", CultureInfo.InvariantCulture)
+                                            dtZDate = DateTime.ParseExact(strZDate, "dd.MM.yyyy", CultureInfo.InvariantCulture)
 
-                                            If dtds < dtFromDate.Value.Date OrElse dtds > dtToDate.Value Then
+                                            If dtZDate < dtFromDate.Value.Date OrElse dtZDate > dtToDate.Value Then
                                                 ' Entries are blanked instead of removed so that
                                                 ' indices stay aligned with seq below. An empty
                                                 ' string means "do not load".
@@ -119,7 +119,6 @@ Partial Public Class frmLoadReceiptToDB
 
                                     Dim AlreadyLoadedZfiles() As String = Directory.GetFiles(strAlreadyLoadedZpath)
 
-                                    Dim j As Integer
                                     Dim seq As New List(Of Integer)
                                     For i = 0 To strSelectedZFiles.Length - 1
                                         If strSelectedZFiles(i) <> "" Then
@@ -132,25 +131,23 @@ Partial Public Class frmLoadReceiptToDB
                                         End If
                                     Next i
 
-                                    j = seq.Count
-
                                     ' When AlwaysIgnoreAlreadyUploadedFiles is True, no question
                                     ' is asked and all matches are dropped. Otherwise a "No"
                                     ' answer, or no matches at all, jumps past the removal.
                                     If AlwaysIgnoreAlreadyUploadedFiles = False Then
 
-                                        If j > 0 Then
+                                        If seq.Count > 0 Then
                                             If MsgBox(strLanguage_LoadReceiptToDB(68) & vbNewLine &
                                                       strLanguage_LoadReceiptToDB(69) & vbNewLine &
                                                       strLanguage_LoadReceiptToDB(70),
                                                       MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
                                             Else
-                                                GoTo noyes
+                                                GoTo SkipRemoval
 
                                             End If
                                         Else
-                                            GoTo noyes
+                                            GoTo SkipRemoval
                                         End If
 
                                     End If
@@ -160,20 +157,20 @@ Partial Public Class frmLoadReceiptToDB
                                         strSelectedZFiles(i) = ""
                                     Next i
 
-noyes:              '-----------------------------------------------------------------------------------------------------
+SkipRemoval:              '-----------------------------------------------------------------------------------------------------
 
-                                    ' If every entry is blank, the code jumps to dang, which
+                                    ' If every entry is blank, the code jumps to NothingToLoad, which
                                     ' re-enables the controls and shows message 44.
-                                    Dim stillloop As Boolean = False
+                                    Dim AnyFileLeft As Boolean = False
 
                                     For i = 0 To strSelectedZFiles.Length - 1
                                         If strSelectedZFiles(i) <> "" Then
-                                            stillloop = True
+                                            AnyFileLeft = True
                                             Exit For
                                         End If
                                     Next i
 
-                                    If stillloop = True Then
+                                    If AnyFileLeft = True Then
 
                                         ' strSettings(16) is expected to start with
                                         ' "016DataBaseType="; the rest is the database type. SQL
@@ -215,19 +212,17 @@ noyes:              '-----------------------------------------------------------
                                             bgwLoadZtoDB.RunWorkerAsync()
                                         End If
                                     Else
-                                        GoTo dang
+                                        GoTo NothingToLoad
                                     End If
 
                                 Else
 ' Reached when the already-loaded folder does not exist.
-strpath:
                                     MsgBox(strLanguage_LoadReceiptToDB(63) & strAlreadyLoadedZpath & strLanguage_LoadReceiptToDB(37) & vbNewLine & strLanguage_LoadReceiptToDB(62), MsgBoxStyle.Critical)
                                     frmSettings.Show()
                                     Me.Close()
                                 End If
                             Else
 ' Reached when the receipt folder does not exist.
-leveeeverythingi:
                                 'Replace the word "directory" with the location of the zPath.
 
                                 MsgBox(strLanguage_LoadReceiptToDB(36) & strZPath & strLanguage_LoadReceiptToDB(37) & vbNewLine & strLanguage_LoadReceiptToDB(62), MsgBoxStyle.Critical)
@@ -236,18 +231,16 @@ leveeeverythingi:
                             End If
                         Else
 ' Reached when the database file does not exist.
-baba:
                             'Replace the word "database" with the location of the database.
                             MsgBox(strLanguage_LoadReceiptToDB(35) & DataBaseFile & strLanguage_LoadReceiptToDB(37) & vbNewLine & strLanguage_LoadReceiptToDB(62), MsgBoxStyle.Critical)
                             frmSettings.Show()
                             Me.Close()
                         End If
-' All paths that do not end at dang arrive here, including a started job and the error messages.
-' The Exit Sub keeps them from falling into dang's reset.
-leaveRightNowjk:
+' All paths that do not end at NothingToLoad arrive here, including a started job and the error messages.
+' The Exit Sub keeps them from falling into NothingToLoad's reset.
                         Exit Sub
 ' This is reached only by GoTo when no files remain to load.
-dang:
+NothingToLoad:
 
                         btnLoadReceiptToDB.Enabled = True
                         btnLoadReceiptToDB.Text = strLanguage_LoadReceiptToDB(10)
