@@ -515,8 +515,8 @@ Partial Public Class frmMain
 
         ' The open-forms counter goes up before the date prompt, so a cancelled or invalid date
         ' still counts.
-        StatStatZTodayFormsOpen += 1
-        lblStatZToday.Text = StatStatZTodayFormsOpen
+        StatZTodayFormsOpen += 1
+        lblStatZToday.Text = StatZTodayFormsOpen
         lblStatZToday.Visible = True
 
         Dim tmpDate As Date

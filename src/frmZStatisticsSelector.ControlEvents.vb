@@ -41,7 +41,7 @@ Partial Public Class frmZStatisticsSelector
 
         ' Add text to listbox of chosen options
         If cbCustomisationItem.SelectedIndex = 13 Then
-            ' Customer Card
+            ' Order serial number
             lstCustomisationExceptFor(cbCustomisationItem.SelectedIndex) = chkExceptFor.Checked
             ' For item 13 the order number text is stored in the value-range slot, and the single
             ' value is kept as entered.
@@ -291,15 +291,12 @@ Partial Public Class frmZStatisticsSelector
                                       ByVal e As System.EventArgs) _
                                       Handles dtReceiptToDate.ValueChanged
 
-        Dim Difference As System.TimeSpan
-
         If dtReceiptToDate.Value < dtReceiptFromDate.Value Then
             ' A To time of 23:59 marks a whole day, so From moves to the start of that day. 1439
             ' minutes is 23 h 59 min, so To of 12 Mar 23:59 gives From of 12 Mar 00:00. After this
             ' From is never later than To, so the From handler changes nothing.
             If dtReceiptToDate.Value.Hour = 23 AndAlso dtReceiptToDate.Value.Minute = 59 Then
-                Difference = TimeSpan.FromMinutes(1439)
-                dtReceiptFromDate.Value = dtReceiptToDate.Value.Subtract(Difference)
+                dtReceiptFromDate.Value = dtReceiptToDate.Value.Subtract(TimeSpan.FromMinutes(1439))
             Else
                 dtReceiptFromDate.Value = dtReceiptToDate.Value
             End If
@@ -360,11 +357,9 @@ Partial Public Class frmZStatisticsSelector
         Dim strResolvedPath As String
 
         ' resolve wildcard names
-        Dim tmpCurDir As String = txtReceiptPath.Text
-        Dim IsCreated As Boolean = False
         ' Wildcard names are resolved before the existence check. strZPath gets the resolved path
         ' while the box keeps the typed text.
-        strResolvedPath = doProperPathName(doResolveWildNames(tmpCurDir, IsCreated))
+        strResolvedPath = doProperPathName(doResolveWildNames(txtReceiptPath.Text, False))
 
         ' Is text different from nothing
         ' and Directory exists
@@ -435,7 +430,7 @@ Partial Public Class frmZStatisticsSelector
         If cbCustomisationItem.SelectedIndex = -1 Then Exit Sub
 
         If cbCustomisationItem.SelectedIndex = 13 Then
-            ' Customer Card
+            ' Order serial number
             txtOrderNum.Visible = True
             chkExceptFor.Visible = False
             lblSingleValue.Visible = False

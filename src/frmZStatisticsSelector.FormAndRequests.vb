@@ -7,17 +7,6 @@ Imports System.Drawing.Printing
 Partial Public Class frmZStatisticsSelector
     Inherits System.Windows.Forms.Form
 
-#Region "Very Important Code"
-
-    'important variables
-
-
-#End Region
-
-#Region "Customisation Info"
-
-#End Region
-
 #Region "General Restrictions"
 
     Private Sub RestrictAccessToRangeVariables()
@@ -40,12 +29,12 @@ Partial Public Class frmZStatisticsSelector
         ' such as "todaydb".
         If AutoAction.ToLower = "today database" Then
             'event handling: count the number of open form instances
-            Global.Ultra_PoS.modGlobal.StatStatZTodayFormsOpen -= 1
+            StatZTodayFormsOpen -= 1
             'event handling: update the label
-            frmMain.lblStatZToday.Text = StatStatZTodayFormsOpen
+            frmMain.lblStatZToday.Text = StatZTodayFormsOpen
 
             'event handling: delete the label and progress bar if all forms, containing the same stuff, are closed
-            If StatStatZTodayFormsOpen <= 0 Then
+            If StatZTodayFormsOpen <= 0 Then
                 ' The test is <= 0 rather than = 0, so the label and bar are also hidden if the
                 ' counter has gone below zero.
                 frmMain.lblStatZToday.Visible = False
@@ -64,7 +53,7 @@ Partial Public Class frmZStatisticsSelector
             End If
         ElseIf AutoAction.ToLower = "total database" Then
             'event handling: count the number of open form instances
-            Global.Ultra_PoS.modGlobal.StatZTotalFormsOpen -= 1
+            StatZTotalFormsOpen -= 1
             'event handling: update the label
             frmMain.lblStatZTotal.Text = StatZTotalFormsOpen
 
@@ -75,7 +64,7 @@ Partial Public Class frmZStatisticsSelector
             End If
         ElseIf AutoAction.ToLower = "products database" Then
             'event handling: count the number of open form instances
-            Global.Ultra_PoS.modGlobal.ProductsStatFormsOpen -= 1
+            ProductsStatFormsOpen -= 1
             'event handling: update the label
             frmMain.lblProductsStat.Text = ProductsStatFormsOpen
 
@@ -150,7 +139,6 @@ Partial Public Class frmZStatisticsSelector
             cbCustomerCard.Text = cbCustomerCard.Items.Item(0).ToString
             cbCustomerCard.SelectedIndex = 0
 
-            'Receipt files
             lstCustomisationExceptFor.AddRange(New Boolean() {False, False, False, False, False, False, False, False, False, False, False, False, False, False})
             ' AddRange appends, so every Load adds 14 more entries; the three lists must already
             ' exist and get the same count so one index addresses the same item in each.
@@ -163,7 +151,6 @@ Partial Public Class frmZStatisticsSelector
             ' falls after the to-date.
             dtReceiptToDate.Value = Today.Date.AddHours(23).AddMinutes(59)
 
-            'Set
             txtReceiptPath.Text = strZPath
 
             'check if the Z directory value has been set to anything other than ''

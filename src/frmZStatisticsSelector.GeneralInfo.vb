@@ -11,8 +11,6 @@ Partial Public Class frmZStatisticsSelector
     ''' under it.
     ''' </summary>
     Private Sub ApplyGeneralInfo(Optional ByVal StoreNum As Integer = -1)
-        Dim mForm As frmZStatisticsSheet = frmNewSheet
-
         ' Every row below fills at most two columns: a label in column 0 and a value in column 1.
         AddColumnsToDatatable(dtReport, 2)
 
@@ -486,9 +484,6 @@ Partial Public Class frmZStatisticsSelector
 
         End If
 
-        mForm = Nothing
-
-        Exit Sub
     End Sub
 
 End Class

@@ -1034,11 +1034,9 @@ Partial Public Class frmZStatisticsSelector
             End If
 
             'Load Database
-            Dim QuerySelect As String
-            QuerySelect = PurchSelectionStr
             ' All six adapters share the one connection opened above. Fill leaves an already-open
             ' connection open, so it stays open until the Close after the discount load.
-            PurchDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
+            PurchDataAdapter = New OleDbDataAdapter(PurchSelectionStr, OleDbConnection)
             PurchDataAdapter.Fill(PurchDataSet, DataBaseTables(DataBaseTablesNum.TablePurchased))
             ' The command builder derives its insert, update and delete commands from this SELECT.
             ' Updates can only be generated when the selected field list includes the table's key.
@@ -1051,9 +1049,8 @@ Partial Public Class frmZStatisticsSelector
             PurchProducts = From row In PurchDataSet.Tables(DataBaseTables(DataBaseTablesNum.TablePurchased))
 
 
-            QuerySelect = DelSelectionStr
             DelDataSet.Clear()
-            DelDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
+            DelDataAdapter = New OleDbDataAdapter(DelSelectionStr, OleDbConnection)
             DelDataAdapter.Fill(DelDataSet, DataBaseTables(DataBaseTablesNum.TableDeleted))
             DelCommandBuilding = New OleDb.OleDbCommandBuilder(DelDataAdapter)
             DelRowCount = DelDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableDeleted)).Rows.Count
@@ -1061,9 +1058,8 @@ Partial Public Class frmZStatisticsSelector
             'Select all rows to manipulate data
             DelProducts = From row In DelDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableDeleted))
 
-            QuerySelect = RetSelectionStr
             RetDataSet.Clear()
-            RetDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
+            RetDataAdapter = New OleDbDataAdapter(RetSelectionStr, OleDbConnection)
             RetDataAdapter.Fill(RetDataSet, DataBaseTables(DataBaseTablesNum.TableReturned))
             RetCommandBuilding = New OleDb.OleDbCommandBuilder(RetDataAdapter)
             RetRowCount = RetDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableReturned)).Rows.Count
@@ -1072,9 +1068,8 @@ Partial Public Class frmZStatisticsSelector
             RetProducts = From row In RetDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableReturned))
 
 
-            QuerySelect = ProdsSelectionStr
             ProdsDataSet.Clear()
-            ProdsDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
+            ProdsDataAdapter = New OleDbDataAdapter(ProdsSelectionStr, OleDbConnection)
             ProdsDataAdapter.Fill(ProdsDataSet, DataBaseTables(DataBaseTablesNum.TableProducts))
             ProdsCommandBuilding = New OleDb.OleDbCommandBuilder(ProdsDataAdapter)
             ProdsRowCount = ProdsDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableProducts)).Rows.Count
@@ -1083,9 +1078,8 @@ Partial Public Class frmZStatisticsSelector
             ProductItems = From row In ProdsDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableProducts))
 
 
-            QuerySelect = CustSelectionStr
             CustDataSet.Clear()
-            CustDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
+            CustDataAdapter = New OleDbDataAdapter(CustSelectionStr, OleDbConnection)
             CustDataAdapter.Fill(CustDataSet, DataBaseTables(DataBaseTablesNum.TableCustomers))
             CustCommandBuilding = New OleDb.OleDbCommandBuilder(CustDataAdapter)
             CustRowCount = CustDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableCustomers)).Rows.Count
@@ -1103,9 +1097,8 @@ Partial Public Class frmZStatisticsSelector
             If DiscSelectionStr.Contains(glbDiscDiscountID + " ") = False Then
                 DiscSelectionStr = DiscSelectionStr + If(DiscSelectionStr.Contains(" WHERE "), " AND ", " WHERE ") + RangeArrayToLINQstring(glbDiscDiscountID, CurrentValidDiscountID, "OR")
             End If
-            QuerySelect = DiscSelectionStr
             DiscDataSet.Clear()
-            DiscDataAdapter = New OleDbDataAdapter(QuerySelect, OleDbConnection)
+            DiscDataAdapter = New OleDbDataAdapter(DiscSelectionStr, OleDbConnection)
             DiscDataAdapter.Fill(DiscDataSet, DataBaseTables(DataBaseTablesNum.TableDiscounts))
             DiscCommandBuilding = New OleDb.OleDbCommandBuilder(DiscDataAdapter)
             DiscRowCount = DiscDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableDiscounts)).Rows.Count

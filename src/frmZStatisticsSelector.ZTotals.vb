@@ -190,21 +190,21 @@ Partial Public Class frmZStatisticsSelector
                         ' The prices include VAT, so the tax column is the summed gross times the
                         ' percent over 100 plus the percent, and the net column is what remains.
                         ' For example, 120.00 at 20 gives a tax of 20.00 and a net of 100.00.
-                        Dim VATNet = VATProductCostWithVAT * VATPercent / (100 + VATPercent)
-                        Dim VATCurrentProductVAT = VATProductCostWithVAT - VATNet
+                        Dim VATAmount = VATProductCostWithVAT * VATPercent / (100 + VATPercent)
+                        Dim NetAmount = VATProductCostWithVAT - VATAmount
                         ' "{0:n2}" formats with two decimals and group separators in the current
                         ' culture. The currency symbol is appended with no space, so 1234.5
                         ' becomes 1,234.50 followed by the symbol under en-US.
-                        Dim NetPriceStringBox As String = String.Format("{0:n2}{1}", VATCurrentProductVAT, CurrencySymbols(0)(CurrentCurrencyNum))
-                        Dim VATvatStringBox As String = String.Format("{0:n2}{1}", VATNet, CurrencySymbols(0)(CurrentCurrencyNum))
+                        Dim NetPriceStringBox As String = String.Format("{0:n2}{1}", NetAmount, CurrencySymbols(0)(CurrentCurrencyNum))
+                        Dim VATvatStringBox As String = String.Format("{0:n2}{1}", VATAmount, CurrencySymbols(0)(CurrentCurrencyNum))
                         Dim PriceWithVATStringBox As String = String.Format("{0:n2}{1}", VATProductCostWithVAT, CurrencySymbols(0)(CurrentCurrencyNum))
                         'Calculate taxes
-                        TotalNetPricePerStorePerPOSPerZNum(iCurrentStore)(CurrPOSIndexNum)(CurrZnum) += VATCurrentProductVAT
-                        TotalTaxPricePerStorePerPOSPerZNum(iCurrentStore)(CurrPOSIndexNum)(CurrZnum) += VATNet
+                        TotalNetPricePerStorePerPOSPerZNum(iCurrentStore)(CurrPOSIndexNum)(CurrZnum) += NetAmount
+                        TotalTaxPricePerStorePerPOSPerZNum(iCurrentStore)(CurrPOSIndexNum)(CurrZnum) += VATAmount
                         TotalInclVATPricePerStorePerPOSPerZNum(iCurrentStore)(CurrPOSIndexNum)(CurrZnum) += VATProductCostWithVAT
                         'Global total taxes
-                        TotalNetPrice += VATCurrentProductVAT
-                        TotalTaxPrice += VATNet
+                        TotalNetPrice += NetAmount
+                        TotalTaxPrice += VATAmount
                         TotalInclVATPrice += VATProductCostWithVAT
                         'add row of vat zstatistics to datatable
                         AddRowToDatatable(dtReport, New String() {VATPercent & "%", NetPriceStringBox, VATvatStringBox, PriceWithVATStringBox})
@@ -230,10 +230,10 @@ Partial Public Class frmZStatisticsSelector
             'calc vat for currvatnum
             Dim VATPercent = CurVAT_Percents(VATPercentIndexes(iCurrentVATNum))
             Dim VATProductCostWithVAT = VAT_PricesPerVAT(iCurrentVATNum)
-            Dim VATNet = VATProductCostWithVAT * VATPercent / (100 + VATPercent)
-            Dim VATCurrentProductVAT = VATProductCostWithVAT - VATNet
-            Dim NetPriceStringBox As String = String.Format("{0:n2}{1}", VATCurrentProductVAT, CurrencySymbols(0)(CurrentCurrencyNum))
-            Dim VATvatStringBox As String = String.Format("{0:n2}{1}", VATNet, CurrencySymbols(0)(CurrentCurrencyNum))
+            Dim VATAmount = VATProductCostWithVAT * VATPercent / (100 + VATPercent)
+            Dim NetAmount = VATProductCostWithVAT - VATAmount
+            Dim NetPriceStringBox As String = String.Format("{0:n2}{1}", NetAmount, CurrencySymbols(0)(CurrentCurrencyNum))
+            Dim VATvatStringBox As String = String.Format("{0:n2}{1}", VATAmount, CurrencySymbols(0)(CurrentCurrencyNum))
             Dim PriceWithVATStringBox As String = String.Format("{0:n2}{1}", VATProductCostWithVAT, CurrencySymbols(0)(CurrentCurrencyNum))
             'add row of total vat percent statistics to datatable
             AddRowToDatatable(dtReport, New String() {VATPercent & "% ", NetPriceStringBox, VATvatStringBox, PriceWithVATStringBox})
@@ -298,7 +298,7 @@ Partial Public Class frmZStatisticsSelector
         ' changed in either case.
         If lsbCustomisationItems.Items.Count > 0 Then
             If lsbCustomisationItems.SelectedIndex <> -1 Then
-                'if ""are deleted from list restore chosen values to default states
+                'the removed item's chosen values go back to their defaults
 
                 lstCustomisationExceptFor(lstCustomisationIndexes(lsbCustomisationItems.SelectedIndex)) = False
                 lstCustomisationSingleValue(lstCustomisationIndexes(lsbCustomisationItems.SelectedIndex)) = -1

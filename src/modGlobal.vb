@@ -151,7 +151,7 @@ Module modGlobal
 
     Public StatGeneralFormsOpen As Integer
     Public StatZTotalFormsOpen As Integer
-    Public StatStatZTodayFormsOpen As Integer
+    Public StatZTodayFormsOpen As Integer
 
     Public ProductsStatFormsOpen As Integer
     Public FreeProductStatFormsOpen As Integer
