@@ -8,7 +8,7 @@ Partial Public Class frmMain
     Private intTimerUnknownCmd As Integer
 
     Public CommandAutoLoad As Boolean
-    Private Counts As Integer
+    Private AutoLoadStep As Integer
 
     Friend WithEvents btnLoadReceiptToDB As System.Windows.Forms.Button
     Friend WithEvents btnExit As System.Windows.Forms.Button
@@ -257,16 +257,16 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' A step sequence with one step per tick, counted by Counts: 1 to 3 pick the last store, box
+    ''' A step sequence with one step per tick, counted by AutoLoadStep: 1 to 3 pick the last store, box
     ''' and Z-level entries, 4 clears chkTimePeriod, 5 selects the files, and 6 checks the database
     ''' and starts the load. Each combo must hold at least one item, because Items(Count - 1) with
     ''' an empty list is Items(-1) and throws.
     ''' </summary>
     Private Sub tmrAutoLoadAllzDelayer_Tick(sender As System.Object, e As System.EventArgs) Handles tmrAutoLoadAll_Z.Tick
-        Counts += 1
+        AutoLoadStep += 1
         With frmLoadReceiptToDB
 
-            If Counts = 1 Then
+            If AutoLoadStep = 1 Then
                 .cbStoreNum.Text = .cbStoreNum.Items(.cbStoreNum.Items.Count - 1).ToString
                 .cbStoreNum.SelectedIndex = .cbStoreNum.Items.Count - 1
                 .cbStoreNum.SelectedItem = .cbStoreNum.Items(.cbStoreNum.Items.Count - 1)
@@ -274,23 +274,23 @@ Partial Public Class frmMain
                 ' later errors go to lblUnknownCmd rather than a message box.
                 glbAutoLoadToDbInProgress = True
 
-            ElseIf Counts = 2 Then
+            ElseIf AutoLoadStep = 2 Then
                 .cbBoxNum.Text = .cbBoxNum.Items(.cbBoxNum.Items.Count - 1).ToString
                 .cbBoxNum.SelectedIndex = .cbBoxNum.Items.Count - 1
                 .cbBoxNum.SelectedItem = .cbBoxNum.Items(.cbBoxNum.Items.Count - 1)
 
-            ElseIf Counts = 3 Then
+            ElseIf AutoLoadStep = 3 Then
                 .cbZlvl.Text = .cbZlvl.Items(.cbZlvl.Items.Count - 1).ToString
                 .cbZlvl.SelectedIndex = .cbZlvl.Items.Count - 1
                 .cbZlvl.SelectedItem = .cbZlvl.Items(.cbZlvl.Items.Count - 1)
 
-            ElseIf Counts = 4 Then
+            ElseIf AutoLoadStep = 4 Then
                 .chkTimePeriod.Checked = False
 
-            ElseIf Counts = 5 Then
+            ElseIf AutoLoadStep = 5 Then
                 .LoadSelectedZFiles(frmLoadReceiptToDB)
 
-            ElseIf Counts = 6 Then
+            ElseIf AutoLoadStep = 6 Then
                 If File.Exists(DataBaseFile) Then
                     ' The type is compared without regard to case. "SQL" stops the sequence,
                     ' "access" starts the background worker, and any other value does nothing at
@@ -304,7 +304,7 @@ Partial Public Class frmMain
 
                         frmLoadReceiptToDB.Close()
                         tmrAutoLoadAll_Z.Enabled = False
-                        Counts = 0
+                        AutoLoadStep = 0
                         btnLoadReceiptToDB.Text = strLanguage_Main(65)
                         btnLoadReceiptToDB.Enabled = True
                         cmdLoadAllZs.Enabled = True
@@ -319,8 +319,8 @@ Partial Public Class frmMain
                         End If
                         glbAutoLoadToDbInProgress = True
                         ' The timer is left running after the worker starts. The next tick makes
-                        ' Counts 7, which falls to the final Else, stops the timer and resets
-                        ' Counts to 0.
+                        ' AutoLoadStep 7, which falls to the final Else, stops the timer and resets
+                        ' AutoLoadStep to 0.
                         frmLoadReceiptToDB.bgwLoadZtoDB.RunWorkerAsync()
                     End If
                 Else
@@ -335,16 +335,16 @@ Partial Public Class frmMain
 
                     frmLoadReceiptToDB.Close()
                     tmrAutoLoadAll_Z.Enabled = False
-                    Counts = 0
+                    AutoLoadStep = 0
                     btnLoadReceiptToDB.Text = strLanguage_Main(65)
                     btnLoadReceiptToDB.Enabled = True
                     cmdLoadAllZs.Enabled = True
                     pbAutoLoad.Visible = False
                 End If
             Else
-                ' Counts values above 6 end here, so the next run starts again at step 1.
+                ' AutoLoadStep values above 6 end here, so the next run starts again at step 1.
                 tmrAutoLoadAll_Z.Enabled = False
-                Counts = 0
+                AutoLoadStep = 0
             End If
         End With
     End Sub
@@ -401,13 +401,13 @@ Partial Public Class frmMain
                                 tmrAutoLoadCheckTime.Enabled = True
                             Else
                                 tmrAutoLoadCheckTime.Enabled = False
-                                Dim ElapsedTimeSpan As TimeSpan = guessNextAutoLoadTime(LastAutoLoadDateTime) - getCurrentTime
+                                Dim TimeToNextAutoLoad As TimeSpan = guessNextAutoLoadTime(LastAutoLoadDateTime) - getCurrentTime
                                 ' Interval takes milliseconds as an Integer, so the wait is the
                                 ' remaining span rounded to whole milliseconds. For example, 6
                                 ' hours gives 6 × 3,600,000 = 21,600,000 ms. An Integer holds at
                                 ' most about 24.8 days of milliseconds.
-                                Dim ElapsedTime As Integer = ElapsedTimeSpan.TotalMilliseconds
-                                tmrAutoloadTomorrowNow.Interval = ElapsedTime
+                                Dim MillisecondsToNextAutoLoad As Integer = TimeToNextAutoLoad.TotalMilliseconds
+                                tmrAutoloadTomorrowNow.Interval = MillisecondsToNextAutoLoad
                                 tmrAutoloadTomorrowNow.Enabled = True
                             End If
                         Else
@@ -422,9 +422,9 @@ Partial Public Class frmMain
                             tmrAutoLoadCheckTime.Enabled = True
                         Else
                             tmrAutoLoadCheckTime.Enabled = False
-                            Dim ElapsedTimeSpan As TimeSpan = guessNextAutoLoadTime(LastAutoLoadDateTime) - getCurrentTime
-                            Dim ElapsedTime As Integer = ElapsedTimeSpan.TotalMilliseconds
-                            tmrAutoloadTomorrowNow.Interval = ElapsedTime
+                            Dim TimeToNextAutoLoad As TimeSpan = guessNextAutoLoadTime(LastAutoLoadDateTime) - getCurrentTime
+                            Dim MillisecondsToNextAutoLoad As Integer = TimeToNextAutoLoad.TotalMilliseconds
+                            tmrAutoloadTomorrowNow.Interval = MillisecondsToNextAutoLoad
                             tmrAutoloadTomorrowNow.Enabled = True
                         End If
                     Else
@@ -433,24 +433,24 @@ Partial Public Class frmMain
                             tmrAutoLoadCheckTime.Enabled = True
                         Else
                             tmrAutoLoadCheckTime.Enabled = False
-                            Dim ElapsedTimeSpan As TimeSpan = guessNextAutoLoadTime(LastAutoLoadDateTime) - getCurrentTime
-                            Dim ElapsedTime As Integer = ElapsedTimeSpan.TotalMilliseconds
-                            tmrAutoloadTomorrowNow.Interval = ElapsedTime
+                            Dim TimeToNextAutoLoad As TimeSpan = guessNextAutoLoadTime(LastAutoLoadDateTime) - getCurrentTime
+                            Dim MillisecondsToNextAutoLoad As Integer = TimeToNextAutoLoad.TotalMilliseconds
+                            tmrAutoloadTomorrowNow.Interval = MillisecondsToNextAutoLoad
                             tmrAutoloadTomorrowNow.Enabled = True
                         End If
                     End If
                 Else
                     ' With no files in frmLoadReceiptToDB.ArrayZPathFiles, no load starts and
-                    ' Counts goes back to 0. Only the wake-up time is scheduled.
+                    ' AutoLoadStep goes back to 0. Only the wake-up time is scheduled.
                     tmrAutoLoadAll_Z.Enabled = False
-                    Counts = 0
+                    AutoLoadStep = 0
                     If DateTime.Compare(getCurrentTime, guessNextAutoLoadTime(LastAutoLoadDateTime)) > 0 Then
                         tmrAutoLoadCheckTime.Enabled = True
                     Else
                         tmrAutoLoadCheckTime.Enabled = False
-                        Dim ElapsedTimeSpan As TimeSpan = guessNextAutoLoadTime(LastAutoLoadDateTime) - getCurrentTime
-                        Dim ElapsedTime As Integer = ElapsedTimeSpan.TotalMilliseconds
-                        tmrAutoloadTomorrowNow.Interval = ElapsedTime
+                        Dim TimeToNextAutoLoad As TimeSpan = guessNextAutoLoadTime(LastAutoLoadDateTime) - getCurrentTime
+                        Dim MillisecondsToNextAutoLoad As Integer = TimeToNextAutoLoad.TotalMilliseconds
+                        tmrAutoloadTomorrowNow.Interval = MillisecondsToNextAutoLoad
                         tmrAutoloadTomorrowNow.Enabled = True
                     End If
                 End If

@@ -205,7 +205,7 @@ Partial Public Class frmMain
             End If
             lblState.Text = "Loading Last-Autoload info"
 
-            'Split to the different Keys
+            'Last auto-load time (ddMMyyyyHHmm)
             If strSettings(52).Length = "052LastAutoLoad=".Length + "ddMMyyyyHHmm".Length Then
                 LastAutoLoadDateTime = DateTime.ParseExact(strSettings(52).Substring("052LastAutoLoad=".Length), "ddMMyyyyHHmm", CultureInfo.InvariantCulture)
             Else
@@ -271,7 +271,7 @@ Partial Public Class frmMain
 
             'Load the Symbols
             CurrencySymbols = ReadListAr(strSettings(111).Substring("111Currencies=".Length), True, True)
-            SetCurrentCurrencySylbol()
+            SetCurrentCurrencySymbol()
 
             'Setting the Current Variables
             SetCurrentPOSVariables()

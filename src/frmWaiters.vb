@@ -99,18 +99,18 @@ Public Class frmWaiters
         PurchProducts = From itemPurch In PurchDataSet.Tables(DataBaseTables(DataBaseTablesNum.TablePurchased)) _
          Where CDate(itemPurch(glbPurchOrderDateTime)) >= dtpStatFromDate.Value AndAlso CDate(itemPurch(glbPurchOrderDateTime)) <= dtpStatToDate.Value AndAlso CInt(itemPurch(glbPurchWaiter)) = Convert.ToInt32(nudStatWaiterID.Value) Select itemPurch
 
-        For Each Items In WaiterItems
+        For Each Shift In WaiterItems
             ' Each shift adds its full span, and break minutes are summed apart and taken off
             ' once. Shifts of 8h and 6h with breaks of 30 and 15 minutes give 14h - 45min =
             ' 13h15m.
-            TotalTimeDiff += CDate(Items(glbWaiEndtime)) - CDate(Items(glbWaiStartTime))
-            TotalBreak += CLng(Items(glbWaiBreakTime))
+            TotalTimeDiff += CDate(Shift(glbWaiEndtime)) - CDate(Shift(glbWaiStartTime))
+            TotalBreak += CLng(Shift(glbWaiBreakTime))
         Next
         ' ApplyGeneralInfo takes Min and Max over WaiterItems, which throw on an empty sequence,
         ' so the report must only be built when at least one shift matched.
         If WaiterItems.Count > 0 Then
             Dim TotWithoutBreak As TimeSpan = TotalTimeDiff.Subtract(TimeSpan.FromMinutes(TotalBreak))
-            Dim TotalSales As Double = PurchProducts.Where(Function(Money) CInt(Money(glbPurchWaiter)) = Convert.ToInt32(nudStatWaiterID.Value)).Sum(Function(Money) CDbl(Money(glbPurchFullPrice)))
+            Dim TotalSales As Double = PurchProducts.Where(Function(Purchase) CInt(Purchase(glbPurchWaiter)) = Convert.ToInt32(nudStatWaiterID.Value)).Sum(Function(Purchase) CDbl(Purchase(glbPurchFullPrice)))
             ApplyGeneralInfo()
             AddColumnsToDatatable(dtReport, 4)
             AddLinesToDatatable(dtReport, 1)
@@ -124,7 +124,7 @@ Public Class frmWaiters
             ' Its columns 3 and 4 must exist by this point, and they receive the report-date label
             ' and today's date.
             dtReport.Rows(3)(3) = strLanguage_Waiters(22)
-            dtReport.Rows(3)(4) = Today.Date.ToLongDateString
+            dtReport.Rows(3)(4) = Today.ToLongDateString
             frmNewSheet.dgvDataGrid.DataSource = dtReport
             ResizeFormHeight(frmNewSheet)
             ResizeFormWidth(frmNewSheet)
@@ -151,10 +151,10 @@ Public Class frmWaiters
         nudBreakTime.Text = WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiBreakTime).ToString
         dtpBeginTime.Value = CDate(WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiStartTime))
         dtpEndTime.Value = CDate(WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiEndtime))
-        Dim dataTime As Date = CDate(WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiModifiedOn))
-        txtModifiedOn.Text = dataTime.ToLongDateString + " " + dataTime.ToShortTimeString
+        Dim LastModified As Date = CDate(WaiDataSet.Tables(DataBaseTables(DataBaseTablesNum.TableWaiters)).Rows(Index).Item(glbWaiModifiedOn))
+        txtModifiedOn.Text = LastModified.ToLongDateString + " " + LastModified.ToShortTimeString
         'disable editing if it's a big difference
-        If dataTime.AddDays(5) < Today Then
+        If LastModified.AddDays(5) < Today Then
             DisableEditing()
             lblMessageEditingDisabled.Visible = True
         Else
@@ -173,8 +173,8 @@ Public Class frmWaiters
         AddRowToDatatable(dtReport, {"", "", UserStreetAddress})
         AddRowToDatatable(dtReport, {"", "", UserZipCode + " " + UserCity})
         ' The period runs from the earliest start to the latest end of the matched shifts.
-        Dim MinDate As Date = CDate((From ZDate In WaiterItems Select ZDate(glbWaiStartTime)).Min)
-        Dim MaxDate As Date = CDate((From ZDate In WaiterItems Select ZDate(glbWaiEndtime)).Max)
+        Dim MinDate As Date = CDate((From Shift In WaiterItems Select Shift(glbWaiStartTime)).Min)
+        Dim MaxDate As Date = CDate((From Shift In WaiterItems Select Shift(glbWaiEndtime)).Max)
         drLine = dtReport.NewRow
         drLine(0) = strLanguage_Waiters(19)
         ' When both ends fall on the same calendar day, only one date is shown.
@@ -198,27 +198,27 @@ Public Class frmWaiters
         AddLinesToDatatable(dtReport, 1)
         Dim StoreNum = (From prods In PurchProducts Select prods(glbPurchStoreNum)).Distinct.ToArray
         Dim CashRegNum(StoreNum.Count - 1)() As Object
-        Dim CashRegisterNumbersPurch(StoreNum.Count - 1) As IEnumerable(Of DataRow)
+        Dim PurchasesPerStore(StoreNum.Count - 1) As IEnumerable(Of DataRow)
 
         For StoreIndex = 0 To (StoreNum.Count - 1)
             ' Store and register values are compared as strings, so a value stored as a number and
             ' as text still groups together. The query is read after this loop, so it keeps its own
             ' copy of the index.
             Dim StoreIndexCopy = StoreIndex
-            CashRegisterNumbersPurch(StoreIndex) = PurchProducts.Where(Function(prods) prods(glbPurchStoreNum).ToString = StoreNum(StoreIndexCopy).ToString)
+            PurchasesPerStore(StoreIndex) = PurchProducts.Where(Function(prods) prods(glbPurchStoreNum).ToString = StoreNum(StoreIndexCopy).ToString)
         Next
 
         '-Preparation - getting all cash register numbers
         ReDim Preserve CashRegNum(StoreNum.Count - 1)
         For StoreIndex = 0 To (StoreNum.Count - 1)
-            CashRegNum(StoreIndex) = (From Prods In CashRegisterNumbersPurch(StoreIndex) Select Prods(glbPurchCashRegisterNum)).Distinct.ToArray
+            CashRegNum(StoreIndex) = (From Prods In PurchasesPerStore(StoreIndex) Select Prods(glbPurchCashRegisterNum)).Distinct.ToArray
         Next
         Dim CashRegNums(StoreNum.Count - 1)() As IEnumerable(Of DataRow)
         For StoreIndex = 0 To (StoreNum.Count - 1)
             ReDim Preserve CashRegNums(StoreIndex)(CashRegNum(StoreIndex).Length - 1)
             For CashRegIndex = 0 To (CashRegNum(StoreIndex).Length - 1)
                 Dim StoreIndexCopy = StoreIndex, CashRegIndexCopy = CashRegIndex
-                CashRegNums(StoreIndex)(CashRegIndex) = From Prods In CashRegisterNumbersPurch(StoreIndex) Where Prods(glbPurchCashRegisterNum).ToString = CashRegNum(StoreIndexCopy)(CashRegIndexCopy).ToString
+                CashRegNums(StoreIndex)(CashRegIndex) = From Prods In PurchasesPerStore(StoreIndex) Where Prods(glbPurchCashRegisterNum).ToString = CashRegNum(StoreIndexCopy)(CashRegIndexCopy).ToString
             Next
 
         Next
@@ -473,12 +473,10 @@ Public Class frmWaiters
     Private Sub dtpEndTime_ValueChanged(sender As Object, e As EventArgs) Handles dtpEndTime.ValueChanged
         If isInitializing = False Then
             If dtpEndTime.Value < dtpBeginTime.Value Then
-                Dim TimeDiff As TimeSpan
                 If dtpEndTime.Value.Hour = 23 AndAlso dtpEndTime.Value.Minute = 59 Then
                     ' 1439 minutes is 23h59m, so an end of 23:59 moves the start back to 00:00 of
                     ' the same day, the mirror of the start handler.
-                    TimeDiff = TimeSpan.FromMinutes(1439)
-                    dtpBeginTime.Value = dtpEndTime.Value.Subtract(TimeDiff)
+                    dtpBeginTime.Value = dtpEndTime.Value.Subtract(TimeSpan.FromMinutes(1439))
                 Else
                     dtpBeginTime.Value = dtpEndTime.Value
                 End If
@@ -500,10 +498,8 @@ Public Class frmWaiters
 
     Private Sub dtpStatToDate_ValueChanged(sender As Object, e As EventArgs) Handles dtpStatToDate.ValueChanged
         If dtpStatToDate.Value < dtpStatFromDate.Value Then
-            Dim TimeDiff As TimeSpan
             If dtpStatToDate.Value.Hour = 23 AndAlso dtpStatToDate.Value.Minute = 59 Then
-                TimeDiff = TimeSpan.FromMinutes(1439)
-                dtpStatFromDate.Value = dtpStatToDate.Value.Subtract(TimeDiff)
+                dtpStatFromDate.Value = dtpStatToDate.Value.Subtract(TimeSpan.FromMinutes(1439))
             Else
                 dtpStatFromDate.Value = dtpStatToDate.Value
             End If

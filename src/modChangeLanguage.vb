@@ -154,10 +154,10 @@ Module modChangeLanguage
     Public Sub About_Language(ByVal frm As frmAbout)
         With frm
             'load language into cache
-            ReadFile(strLanguageFolders & CurrentLanguage & "\" & frm.Name.ToString & ".lng", frm.strLanguage_About, "ReadToEnd", False, 1)
+            ReadFile(strLanguageFolders & CurrentLanguage & "\" & frm.Name & ".lng", frm.strLanguage_About, "ReadToEnd", False, 1)
             Dim Lang() As String = frm.strLanguage_About
             'about credits
-            ReadFile(strLanguageFolders & CurrentLanguage & "\" & frm.Name.ToString & "_Textbox.lng", frm.txtCredits, "ReadToEnd", False, 1, False)
+            ReadFile(strLanguageFolders & CurrentLanguage & "\" & frm.Name & "_Textbox.lng", frm.txtCredits, "ReadToEnd", False, 1, False)
             'Load language
             On Error Resume Next
             .lblAssemblyName.Text = Lang(1)

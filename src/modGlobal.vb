@@ -8,7 +8,7 @@ Module modGlobal
 
     Public CurrencySymbols As List(Of List(Of String))
     ''' <summary>
-    ''' Index into CurrencySymbols(0), applied by SetCurrentCurrencySylbol. Changing this value
+    ''' Index into CurrencySymbols(0), applied by SetCurrentCurrencySymbol. Changing this value
     ''' alone does not update CurCurrencySymbol.
     ''' </summary>
     Public CurrentCurrencyNum As Integer = 0
@@ -89,7 +89,7 @@ Module modGlobal
         CurIPaidByGiftCoupon = iPaidByGiftCoupon(POSKindNum)
     End Sub
 
-    Public Sub SetCurrentCurrencySylbol()
+    Public Sub SetCurrentCurrencySymbol()
         ' Only the first inner list of CurrencySymbols is read here. CurrentCurrencyNum must be a
         ' valid index into that list.
         CurCurrencySymbol = CurrencySymbols(0)(CurrentCurrencyNum)
@@ -187,91 +187,91 @@ Module modGlobal
         If glbPurchStoreNum <> "" Then
             ' The trailing ", " is needed by the trim step at the end of this sub. Every append in
             ' this sub must keep it, or the trim will cut into a column name.
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchStoreNum & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchStoreNum & ", "
         End If
 
         glbPurchCashRegisterNum = FindInLst(lstTablePurchasedItems, "Cash Register Number=", "", True)
         If glbPurchCashRegisterNum <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchCashRegisterNum & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchCashRegisterNum & ", "
         End If
         glbPurchZlvl = FindInLst(lstTablePurchasedItems, "Z's level=", "", True)
         If glbPurchZlvl <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchZlvl & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchZlvl & ", "
         End If
 
         glbPurchZsDate = FindInLst(lstTablePurchasedItems, "Z's Date=", "", True)
         If glbPurchZsDate <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchZsDate & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchZsDate & ", "
         End If
         glbPurchZNum = FindInLst(lstTablePurchasedItems, "Z's Number=", "", True)
         If glbPurchZNum <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchZNum & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchZNum & ", "
         End If
 
         glbPurchProductID = FindInLst(lstTablePurchasedItems, "Product ID=", "", True)
         If glbPurchProductID <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchProductID & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchProductID & ", "
         End If
         glbPurchProductName = FindInLst(lstTablePurchasedItems, "Product Name=", "", True)
         If glbPurchProductName <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchProductName & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchProductName & ", "
         End If
         glbPurchQuantity = FindInLst(lstTablePurchasedItems, "Quantity=", "", True)
         If glbPurchQuantity <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchQuantity & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchQuantity & ", "
         End If
 
         glbPurchFullPrice = FindInLst(lstTablePurchasedItems, "Full Price=", "", True)
         If glbPurchFullPrice <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchFullPrice & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchFullPrice & ", "
         End If
         glbPurchVAT = FindInLst(lstTablePurchasedItems, "VAT=", "", True)
         If glbPurchVAT <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchVAT & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchVAT & ", "
         End If
         glbPurchPaymentMethod = FindInLst(lstTablePurchasedItems, "Payment Method Number=", "", True)
         If glbPurchPaymentMethod <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchPaymentMethod & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchPaymentMethod & ", "
         End If
 
         glbPurchCustomerAcc = FindInLst(lstTablePurchasedItems, "Customer Acc Number=", "", True)
         If glbPurchCustomerAcc <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchCustomerAcc & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchCustomerAcc & ", "
         End If
         glbPurchWaiter = FindInLst(lstTablePurchasedItems, "Server/Waiter Number=", "", True)
         If glbPurchWaiter <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchWaiter & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchWaiter & ", "
         End If
         glbPurchMagneticKey = FindInLst(lstTablePurchasedItems, "Magnetic Key Number=", "", True)
         If glbPurchMagneticKey <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchMagneticKey & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchMagneticKey & ", "
         End If
 
         glbPurchOrderDateTime = FindInLst(lstTablePurchasedItems, "Order's Date Time=", "", True)
         If glbPurchOrderDateTime <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchOrderDateTime & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchOrderDateTime & ", "
         End If
         glbPurchOrderSN = FindInLst(lstTablePurchasedItems, "Order's S/N=", "", True)
         If glbPurchOrderSN <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchOrderSN & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchOrderSN & ", "
         End If
 
         glbPurchFreeProdID = FindInLst(lstTablePurchasedItems, "Free Product ID/Number=", "", True)
         If glbPurchFreeProdID <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchFreeProdID & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchFreeProdID & ", "
         End If
         glbPurchTable = FindInLst(lstTablePurchasedItems, "Table Number=", "", True)
         If glbPurchTable <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchTable & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchTable & ", "
         End If
         glbPurchDiscountID = FindInLst(lstTablePurchasedItems, "Discount ID/Num=", "", True)
         If glbPurchDiscountID <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchDiscountID & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchDiscountID & ", "
         End If
 
         glbPurchCustomerCard = FindInLst(lstTablePurchasedItems, "Customer Card (Boolean)=", "", True)
         If glbPurchCustomerCard <> "" Then
-            DbPurchFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchCustomerCard & ", "
+            DbPurchFieldsToSelect += DataBaseTables(DataBaseTablesNum.TablePurchased) & "." & glbPurchCustomerCard & ", "
         End If
 
 
@@ -284,67 +284,67 @@ Module modGlobal
         DbDelFieldsToSelect = ""
         glbDelStoreNum = FindInLst(lstTableDeletedItems, "Store Number=", "", True)
         If glbDelStoreNum <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelStoreNum & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelStoreNum & ", "
         End If
         glbDelCashRegisterNum = FindInLst(lstTableDeletedItems, "Cash Register Number=", "", True)
         If glbDelCashRegisterNum <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelCashRegisterNum & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelCashRegisterNum & ", "
         End If
         glbDelZlvl = FindInLst(lstTableDeletedItems, "Z's level=", "", True)
         If glbDelZlvl <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelZlvl & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelZlvl & ", "
         End If
         glbDelZsDate = FindInLst(lstTableDeletedItems, "Z's Date=", "", True)
         If glbDelZsDate <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelZsDate & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelZsDate & ", "
         End If
         glbDelZNum = FindInLst(lstTableDeletedItems, "Z's Number=", "", True)
         If glbDelZNum <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelZNum & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelZNum & ", "
         End If
 
         glbDelProductID = FindInLst(lstTableDeletedItems, "Product ID=", "", True)
         If glbDelProductID <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelProductID & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelProductID & ", "
         End If
         glbDelProductName = FindInLst(lstTableDeletedItems, "Product Name=", "", True)
         If glbDelProductName <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelProductName & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelProductName & ", "
         End If
         glbDelQuantity = FindInLst(lstTableDeletedItems, "Quantity=", "", True)
         If glbDelQuantity <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelQuantity & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelQuantity & ", "
         End If
         glbDelFullPrice = FindInLst(lstTableDeletedItems, "Full Price=", "", True)
         If glbDelFullPrice <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelFullPrice & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelFullPrice & ", "
         End If
 
         glbDelCustomerAcc = FindInLst(lstTableDeletedItems, "Customer Acc Number=", "", True)
         If glbDelCustomerAcc <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelCustomerAcc & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelCustomerAcc & ", "
         End If
         glbDelWaiter = FindInLst(lstTableDeletedItems, "Server/Waiter Number=", "", True)
         If glbDelWaiter <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelWaiter & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelWaiter & ", "
         End If
         glbDelMagneticKey = FindInLst(lstTableDeletedItems, "Magnetic Key Number=", "", True)
         If glbDelMagneticKey <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelMagneticKey & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelMagneticKey & ", "
         End If
 
         glbDelOrderDateTime = FindInLst(lstTableDeletedItems, "Order's Date Time=", "", True)
         If glbDelOrderDateTime <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelOrderDateTime & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelOrderDateTime & ", "
         End If
         glbDelOrderSN = FindInLst(lstTableDeletedItems, "Order's S/N=", "", True)
         If glbDelOrderSN <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelOrderSN & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelOrderSN & ", "
         End If
 
         glbDelTable = FindInLst(lstTableDeletedItems, "Table Number=", "", True)
         If glbDelTable <> "" Then
-            DbDelFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelTable & ", "
+            DbDelFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDeleted) & "." & glbDelTable & ", "
         End If
 
 
@@ -357,71 +357,71 @@ Module modGlobal
         DbRetFieldsToSelect = ""
         glbRetStoreNum = FindInLst(lstTableReturnedItems, "Store Number=", "", True)
         If glbRetStoreNum <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetStoreNum & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetStoreNum & ", "
         End If
         glbRetCashRegisterNum = FindInLst(lstTableReturnedItems, "Cash Register Number=", "", True)
         If glbRetCashRegisterNum <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetCashRegisterNum & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetCashRegisterNum & ", "
         End If
         glbRetZlvl = FindInLst(lstTableReturnedItems, "Z's level=", "", True)
         If glbRetZlvl <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetZlvl & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetZlvl & ", "
         End If
         glbRetZsDate = FindInLst(lstTableReturnedItems, "Z's Date=", "", True)
         If glbRetZsDate <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetZsDate & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetZsDate & ", "
         End If
         glbRetZNum = FindInLst(lstTableReturnedItems, "Z's Number=", "", True)
         If glbRetZNum <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetZNum & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetZNum & ", "
         End If
 
         glbRetProductID = FindInLst(lstTableReturnedItems, "Product ID=", "", True)
         If glbRetProductID <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetProductID & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetProductID & ", "
         End If
         glbRetProductName = FindInLst(lstTableReturnedItems, "Product Name=", "", True)
         If glbRetProductName <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetProductName & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetProductName & ", "
         End If
         glbRetQuantity = FindInLst(lstTableReturnedItems, "Quantity=", "", True)
         If glbRetQuantity <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetQuantity & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetQuantity & ", "
         End If
         glbRetFullPrice = FindInLst(lstTableReturnedItems, "Full Price=", "", True)
         If glbRetFullPrice <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetFullPrice & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetFullPrice & ", "
         End If
 
         glbRetCustomerAcc = FindInLst(lstTableReturnedItems, "Customer Acc Number=", "", True)
         If glbRetCustomerAcc <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetCustomerAcc & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetCustomerAcc & ", "
         End If
         glbRetWaiter = FindInLst(lstTableReturnedItems, "Server/Waiter Number=", "", True)
         If glbRetWaiter <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetWaiter & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetWaiter & ", "
         End If
         glbRetMagneticKey = FindInLst(lstTableReturnedItems, "Magnetic Key Number=", "", True)
         If glbRetMagneticKey <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetMagneticKey & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetMagneticKey & ", "
         End If
 
         glbRetOrderDateTime = FindInLst(lstTableReturnedItems, "Order's Date Time=", "", True)
         If glbRetOrderDateTime <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetOrderDateTime & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetOrderDateTime & ", "
         End If
         glbRetOrderSN = FindInLst(lstTableReturnedItems, "Order's S/N=", "", True)
         If glbRetOrderSN <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetOrderSN & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetOrderSN & ", "
         End If
 
         glbRetTable = FindInLst(lstTableReturnedItems, "Table Number=", "", True)
         If glbRetTable <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetTable & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetTable & ", "
         End If
         glbRetDiscarded = FindInLst(lstTableReturnedItems, "Discarded Products' ID=", "", True)
         If glbRetDiscarded <> "" Then
-            DbRetFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetDiscarded & ", "
+            DbRetFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableReturned) & "." & glbRetDiscarded & ", "
         End If
 
 
@@ -434,23 +434,23 @@ Module modGlobal
         DbProdsFieldsToSelect = ""
         glbProdsProductID = FindInLst(lstTableProductsItems, "Product's ID=", "", True)
         If glbProdsProductID <> "" Then
-            DbProdsFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableProducts) & "." & glbProdsProductID & ", "
+            DbProdsFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableProducts) & "." & glbProdsProductID & ", "
         End If
         glbProdsProductName = FindInLst(lstTableProductsItems, "Product's Name=", "", True)
         If glbProdsProductName <> "" Then
-            DbProdsFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableProducts) & "." & glbProdsProductName & ", "
+            DbProdsFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableProducts) & "." & glbProdsProductName & ", "
         End If
         glbProdsGroup = FindInLst(lstTableProductsItems, "Group=", "", True)
         If glbProdsGroup <> "" Then
-            DbProdsFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableProducts) & "." & glbProdsGroup & ", "
+            DbProdsFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableProducts) & "." & glbProdsGroup & ", "
         End If
         glbProdsSubGroup = FindInLst(lstTableProductsItems, "SubGroup=", "", True)
         If glbProdsSubGroup <> "" Then
-            DbProdsFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableProducts) & "." & glbProdsSubGroup & ", "
+            DbProdsFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableProducts) & "." & glbProdsSubGroup & ", "
         End If
         glbProdsPrice = FindInLst(lstTableProductsItems, "Price=", "", True)
         If glbProdsPrice <> "" Then
-            DbProdsFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableProducts) & "." & glbProdsPrice & ", "
+            DbProdsFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableProducts) & "." & glbProdsPrice & ", "
         End If
 
 
@@ -463,62 +463,62 @@ Module modGlobal
         DbCustFieldsToSelect = ""
         glbCustCustomerID = FindInLst(lstTableCustomerItems, "Customer's ID=", "", True)
         If glbCustCustomerID <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustCustomerID & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustCustomerID & ", "
         End If
 
         glbCustFinancialLimit = FindInLst(lstTableCustomerItems, "Financial Limit=", "", True)
         If glbCustFinancialLimit <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustFinancialLimit & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustFinancialLimit & ", "
         End If
         glbCustStatus = FindInLst(lstTableCustomerItems, "Status Number=", "", True)
         If glbCustStatus <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustStatus & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustStatus & ", "
         End If
 
         glbCustDiscountPercent = FindInLst(lstTableCustomerItems, "Discount Percent=", "", True)
         If glbCustDiscountPercent <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustDiscountPercent & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustDiscountPercent & ", "
         End If
         glbCustCardNumber = FindInLst(lstTableCustomerItems, "Card Number=", "", True)
         If glbCustCardNumber <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustCardNumber & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustCardNumber & ", "
         End If
 
         glbCustFirmName = FindInLst(lstTableCustomerItems, "Firm's Name=", "", True)
         If glbCustFirmName <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustFirmName & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustFirmName & ", "
         End If
         glbCustAddress = FindInLst(lstTableCustomerItems, "Address=", "", True)
         If glbCustAddress <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustAddress & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustAddress & ", "
         End If
         glbCustCountry = FindInLst(lstTableCustomerItems, "Country=", "", True)
         If glbCustCountry <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustCountry & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustCountry & ", "
         End If
         glbCustCity = FindInLst(lstTableCustomerItems, "City=", "", True)
         If glbCustCity <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustCity & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustCity & ", "
         End If
         glbCustZipCode = FindInLst(lstTableCustomerItems, "Zip Code=", "", True)
         If glbCustZipCode <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustZipCode & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustZipCode & ", "
         End If
         glbCustPhoneNumber = FindInLst(lstTableCustomerItems, "Phone Number=", "", True)
         If glbCustPhoneNumber <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustPhoneNumber & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustPhoneNumber & ", "
         End If
         glbCustFaxNumber = FindInLst(lstTableCustomerItems, "Fax Number=", "", True)
         If glbCustFaxNumber <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustFaxNumber & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustFaxNumber & ", "
         End If
         glbCustEmail = FindInLst(lstTableCustomerItems, "Email=", "", True)
         If glbCustEmail <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustEmail & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustEmail & ", "
         End If
         glbCustGroup = FindInLst(lstTableCustomerItems, "Group=", "", True)
         If glbCustGroup <> "" Then
-            DbCustFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustGroup & ", "
+            DbCustFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableCustomers) & "." & glbCustGroup & ", "
         End If
 
 
@@ -531,59 +531,59 @@ Module modGlobal
         DbDiscFieldsToSelect = ""
         glbDiscDiscountID = FindInLst(lstTableDiscountsItems, "Discount ID=", "", True)
         If glbDiscDiscountID <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscDiscountID & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscDiscountID & ", "
         End If
         glbDiscZNum = FindInLst(lstTableDiscountsItems, "Z Number=", "", True)
         If glbDiscZNum <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscZNum & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscZNum & ", "
         End If
         glbDiscStoreNum = FindInLst(lstTableDiscountsItems, "Store Number=", "", True)
         If glbDiscStoreNum <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscStoreNum & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscStoreNum & ", "
         End If
         glbDiscCashRegisterNum = FindInLst(lstTableDiscountsItems, "Cash Register Number=", "", True)
         If glbDiscCashRegisterNum <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscCashRegisterNum & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscCashRegisterNum & ", "
         End If
         glbDiscZlvl = FindInLst(lstTableDiscountsItems, "Z's level=", "", True)
         If glbDiscZlvl <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscZlvl & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscZlvl & ", "
         End If
         glbDiscZsDate = FindInLst(lstTableDiscountsItems, "Z's Date=", "", True)
         If glbDiscZsDate <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscZsDate & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscZsDate & ", "
         End If
         glbDiscVAT = FindInLst(lstTableDiscountsItems, "VAT=", "", True)
         If glbDiscVAT <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscVAT & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscVAT & ", "
         End If
         glbDiscPaymentMethod = FindInLst(lstTableDiscountsItems, "Payment Method=", "", True)
         If glbDiscPaymentMethod <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscPaymentMethod & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscPaymentMethod & ", "
         End If
         glbDiscFullPrice = FindInLst(lstTableDiscountsItems, "Full Price=", "", True)
         If glbDiscFullPrice <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscFullPrice & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscFullPrice & ", "
         End If
         glbDiscServer = FindInLst(lstTableDiscountsItems, "Server=", "", True)
         If glbDiscServer <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscServer & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscServer & ", "
         End If
         glbDiscMagneticKey = FindInLst(lstTableDiscountsItems, "Magnetic Key=", "", True)
         If glbDiscMagneticKey <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscMagneticKey & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscMagneticKey & ", "
         End If
         glbDiscOrderDateTime = FindInLst(lstTableDiscountsItems, "Order DateTime=", "", True)
         If glbDiscOrderDateTime <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscOrderDateTime & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscOrderDateTime & ", "
         End If
         glbDiscOrderSN = FindInLst(lstTableDiscountsItems, "Order's Serial Number=", "", True)
         If glbDiscOrderSN <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscOrderSN & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscOrderSN & ", "
         End If
         glbDiscTable = FindInLst(lstTableDiscountsItems, "Table Number=", "", True)
         If glbDiscTable <> "" Then
-            DbDiscFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscTable & ", "
+            DbDiscFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableDiscounts) & "." & glbDiscTable & ", "
         End If
 
 
@@ -596,31 +596,31 @@ Module modGlobal
         DbWaiFieldsToSelect = ""
         glbWaiPrimaryKeyID = FindInLst(lstTableWaitersItems, "ID=", "", True)
         If glbWaiPrimaryKeyID <> "" Then
-            DbWaiFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiPrimaryKeyID & ", "
+            DbWaiFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiPrimaryKeyID & ", "
         End If
         glbWaiWaiterID = FindInLst(lstTableWaitersItems, "Waiter's ID=", "", True)
         If glbWaiWaiterID <> "" Then
-            DbWaiFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiWaiterID & ", "
+            DbWaiFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiWaiterID & ", "
         End If
 
         glbWaiStartTime = FindInLst(lstTableWaitersItems, "Work Begin Time=", "", True)
         If glbWaiStartTime <> "" Then
-            DbWaiFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiStartTime & ", "
+            DbWaiFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiStartTime & ", "
         End If
 
         glbWaiEndtime = FindInLst(lstTableWaitersItems, "Work End Time=", "", True)
         If glbWaiEndtime <> "" Then
-            DbWaiFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiEndtime & ", "
+            DbWaiFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiEndtime & ", "
         End If
 
         glbWaiBreakTime = FindInLst(lstTableWaitersItems, "Break Time=", "", True)
         If glbWaiBreakTime <> "" Then
-            DbWaiFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiBreakTime & ", "
+            DbWaiFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiBreakTime & ", "
         End If
 
         glbWaiModifiedOn = FindInLst(lstTableWaitersItems, "Last Modified On=", "", True)
         If glbWaiModifiedOn <> "" Then
-            DbWaiFieldsToSelect += "" & DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiModifiedOn & ", "
+            DbWaiFieldsToSelect += DataBaseTables(DataBaseTablesNum.TableWaiters) & "." & glbWaiModifiedOn & ", "
         End If
 
 
@@ -820,15 +820,13 @@ Module modGlobal
 #End Region
 
 
-    Public Function ZFileDate(filesDate As String) As String
+    Public Function ZFileDate(fileName As String) As String
 
         ' Takes the last 12 characters, then the first 8 of those. This drops a fixed 4-character
         ' tail, such as an extension with its dot. For example, "Z_12345678.txt" gives "12345678".
         ' If the input is shorter than 12 characters, Right returns all of it, and Left then
         ' returns up to its first 8 characters. The length is never checked.
-        Dim strZfileDate As String = Left(Right(filesDate, 12), 8)
-
-        Return strZfileDate
+        Return Left(Right(fileName, 12), 8)
 
     End Function
 
