@@ -37,6 +37,14 @@ Partial Public Class frmZStatisticsSelector
     End Function
 
     ''' <summary>
+    ''' The VAT included in a gross amount at a percent: 120.00 at 20 holds 20.00. The Z report and
+    ''' the General report both take their tax column from here.
+    ''' </summary>
+    Private Function TaxIncluded(ByVal Gross As Double, ByVal Percent As Integer) As Double
+        Return Gross * Percent / (100 + Percent)
+    End Function
+
+    ''' <summary>
     ''' The Z report of the chosen day: per store, register, Z number and VAT, then the takings.
     ''' The selector itself is invisible, so it closes once its sheet is shown.
     ''' </summary>
@@ -89,7 +97,7 @@ Partial Public Class frmZStatisticsSelector
                 Exit Sub
             End If
             VAT_PricesPerVAT(v) = PurchProducts.Where(Function(Products) Products(glbPurchVAT) = VATNum).Sum(Function(Products) CDbl(Products(glbPurchFullPrice)))
-            Dim Tax As Double = VAT_PricesPerVAT(v) * CurVAT_Percents(VATIndex) / (100 + CurVAT_Percents(VATIndex))
+            Dim Tax As Double = TaxIncluded(VAT_PricesPerVAT(v), CurVAT_Percents(VATIndex))
             NetSum += VAT_PricesPerVAT(v) - Tax
             TaxSum += Tax
             GrossSum += VAT_PricesPerVAT(v)

@@ -190,7 +190,7 @@ Partial Public Class frmZStatisticsSelector
                         ' The prices include VAT, so the tax column is the summed gross times the
                         ' percent over 100 plus the percent, and the net column is what remains.
                         ' For example, 120.00 at 20 gives a tax of 20.00 and a net of 100.00.
-                        Dim VATAmount = VATProductCostWithVAT * VATPercent / (100 + VATPercent)
+                        Dim VATAmount = TaxIncluded(VATProductCostWithVAT, VATPercent)
                         Dim NetAmount = VATProductCostWithVAT - VATAmount
                         ' "{0:n2}" formats with two decimals and group separators in the current
                         ' culture. The currency symbol is appended with no space, so 1234.5
@@ -230,7 +230,7 @@ Partial Public Class frmZStatisticsSelector
             'calc vat for currvatnum
             Dim VATPercent = CurVAT_Percents(VATPercentIndexes(iCurrentVATNum))
             Dim VATProductCostWithVAT = VAT_PricesPerVAT(iCurrentVATNum)
-            Dim VATAmount = VATProductCostWithVAT * VATPercent / (100 + VATPercent)
+            Dim VATAmount = TaxIncluded(VATProductCostWithVAT, VATPercent)
             Dim NetAmount = VATProductCostWithVAT - VATAmount
             Dim NetPriceStringBox As String = String.Format("{0:n2}{1}", NetAmount, CurrencySymbols(0)(CurrentCurrencyNum))
             Dim VATvatStringBox As String = String.Format("{0:n2}{1}", VATAmount, CurrencySymbols(0)(CurrentCurrencyNum))
